@@ -1,0 +1,106 @@
+Imports CommonUtils.FileUtils
+Public Class CheckIntegrityUserActionForm
+	Private FFilePath As String
+	Private FClosedByAccepting As Boolean = False
+    Private FCancelling As Boolean = False
+
+    Public Sub Setup(ByVal aFilePath As String, ByVal aNewFilePath As String, ByVal aCheckIntegrityResult As TCheckIntegrityResult)
+        FFilePath = aFilePath
+
+        Dim P As String = My.Computer.FileSystem.GetParentPath(FFilePath)
+        Dim LivedocName As String = My.Computer.FileSystem.GetName(FFilePath)
+        Dim NewName As String = My.Computer.FileSystem.GetName(aNewFilePath)
+
+        ' Each case sets all five options and checks an enabled default; for a result not listed,
+        ' none is checked and Execute can return unknown.
+        Select Case aCheckIntegrityResult
+            Case TCheckIntegrityResult.doesNotExist
+
+                lblMessage.Text = "Live document '" & LivedocName & "' has dissapeared from its last location (" & P & ") while Live!Doc Monitor was not running."
+                rbIsANewRevision.Enabled = False
+                rbIsANewName.Enabled = False
+                rbRemoveLiveDoc.Enabled = True
+                rbLiveDocIsLost.Enabled = True
+                rbFindLiveDocManually.Enabled = True
+
+                rbFindLiveDocManually.Checked = True
+
+            Case TCheckIntegrityResult.contentIsChanged
+                lblMessage.Text = "The content of the live document '" & LivedocName & "' seems to be changed while Live!Doc Monitor was not running."
+                rbIsANewRevision.Enabled = True
+                rbIsANewName.Enabled = False
+                rbRemoveLiveDoc.Enabled = True
+                rbLiveDocIsLost.Enabled = False
+                rbFindLiveDocManually.Enabled = True
+
+                rbIsANewRevision.Checked = True
+            Case TCheckIntegrityResult.nameHasChanged
+
+                lblMessage.Text = "The name of the live document '" & LivedocName & "' seems to be changed by '" & NewName & "' while Live!Doc Monitor was not running."
+                rbIsANewRevision.Enabled = False
+                rbIsANewName.Enabled = True
+                rbRemoveLiveDoc.Enabled = True
+                rbLiveDocIsLost.Enabled = True
+                rbFindLiveDocManually.Enabled = True
+
+                rbIsANewName.Checked = True
+        End Select
+    End Sub
+
+	''' <summary>
+	''' DoTheSame is written only on OK; on abort the caller's value is left as it was.
+	''' </summary>
+	Public Function Execute(ByRef DoTheSame As Boolean) As TCheckIntegrityUserAction
+		Dim Res As DialogResult = ShowDialog()
+        If Res = Windows.Forms.DialogResult.OK Then
+            DoTheSame = cbDoTheSame.Checked
+            If rbIsANewRevision.Checked Then Return TCheckIntegrityUserAction.isANewRevision
+            If rbIsANewName.Checked Then Return TCheckIntegrityUserAction.isANewName
+            If rbRemoveLiveDoc.Checked Then Return TCheckIntegrityUserAction.removeFromLiveDocList
+            If rbLiveDocIsLost.Checked Then Return TCheckIntegrityUserAction.considerAsLost
+			If rbFindLiveDocManually.Checked Then Return TCheckIntegrityUserAction.findManually
+            Return TCheckIntegrityUserAction.unknown
+		Else
+			' Any result other than OK, including closing from the title bar, is reported as
+			' aborted.
+			Return TCheckIntegrityUserAction.aborted
+		End If
+	End Function
+
+
+    Private Sub DoExecuteAction()
+		' Set before DialogResult, because assigning DialogResult closes the modal dialog and
+		' FormClosed reads this flag.
+		FClosedByAccepting = True
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+    End Sub
+
+	Private Sub DoCancelIntegrityCheck()
+		' Answering No leaves DialogResult unset, so the dialog stays open when reached from the
+		' Cancel button.
+		If MsgBox("Are you sure you want to cancel the rest of the integrity check?", MsgBoxStyle.YesNo, "Live!Doc Monitor") = MsgBoxResult.Yes Then
+			FCancelling = True
+			Me.DialogResult = Windows.Forms.DialogResult.Cancel
+		End If
+	End Sub
+
+    Private Sub btnAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click
+        DoExecuteAction()
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+		DoCancelIntegrityCheck()
+    End Sub
+
+	''' <summary>
+	''' Closing from the title bar sets neither flag, so it still goes through the cancel
+	''' confirmation; closes from Accept or a confirmed Cancel are skipped here so the prompt is not
+	''' shown twice.
+	''' </summary>
+	Private Sub CheckIntegrityUserActionForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+		If Not FClosedByAccepting And Not FCancelling Then
+			DoCancelIntegrityCheck()
+		End If
+	End Sub
+
+End Class

@@ -1,0 +1,54 @@
+Partial Class FormMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MainFSWatcher As System.IO.FileSystemWatcher
+    Friend WithEvents FilesCreatedReview As System.Windows.Forms.Timer
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents FilesModifiedReview As System.Windows.Forms.Timer
+    Friend WithEvents NotifyIcon As System.Windows.Forms.NotifyIcon
+    Friend WithEvents NotifyIconMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mDetails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblLiveArea As System.Windows.Forms.Label
+    Friend WithEvents LiveDocList_FSWatcher As System.IO.FileSystemWatcher
+    Friend WithEvents StatisticsUpdateTimer As System.Windows.Forms.Timer
+    Friend WithEvents lvLiveDocuments As System.Windows.Forms.ListView
+    Friend WithEvents ilLiveDocLargeIcons As System.Windows.Forms.ImageList
+    Friend WithEvents ilLiveDocSmallIcons As System.Windows.Forms.ImageList
+    Friend WithEvents tsListViewMode As System.Windows.Forms.ToolStrip
+    Friend WithEvents sbViews As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents LargeIconsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DetailsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SmaillIconsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chLiveDocName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chLastLocationDate As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chLastLocation As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chRelocationsCount As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chCopiesCount As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chRevisionsCount As System.Windows.Forms.ColumnHeader
+    Friend WithEvents btnHistory As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents btnCopies As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents btnRevisions As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FindCopiesNowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveAllCopiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyLiveDocLinkToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenCurrentLocationFolderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents chAge As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chWorkingTime As System.Windows.Forms.ColumnHeader
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnStatistics As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ShowLifeEvolutionGraphsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GenerateNumericalReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmLiveDocContextualMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAssignFamily As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
