@@ -52,7 +52,7 @@ Public Class FormMain
 
         Else
 
-            If Me.LiveDocList.LoadFromFile(Configuration.LiveDocListFile, -1) <> TLiveDocResult.ERR_NONE Then
+            If Me.LiveDocList.LoadFromFile(Configuration.LiveDocListFile, -1) <> TLiveDocResult.teOk Then
 
                 MsgBox("The Live!Doc list file could not be read so the document(s) have not been sent to life.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Live!Doc SendTo")
 
@@ -70,12 +70,12 @@ Public Class FormMain
 
                             Select Case CommonUtils.FileUtils.FileType(FileToSend)
 
-                                Case CommonUtils.FileUtils.TFileType.ftFile
+                                Case CommonUtils.FileUtils.TFileType.ftArchive
 
                                     ' A directly passed file stops the run on any result other
-                                    ' than ERR_NONE, including an already listed file, and no
+                                    ' than teOk, including an already listed file, and no
                                     ' specific message is shown.
-                                    Result = (SendAFileToLife(FileToSend) = TLiveDocResult.ERR_NONE)
+                                    Result = (SendAFileToLife(FileToSend) = TLiveDocResult.teOk)
                                     If Result Then NumFiles += 1
                                     If ChangesInsideLA Then
                                         ' Only the first live area is checked, by a
@@ -106,15 +106,15 @@ Public Class FormMain
 
                                             ' After a failure inside a folder, the remaining files
                                             ' are skipped, and so are later arguments.
-                                            If Result And CommonUtils.FileUtils.FileType(FileName) = CommonUtils.FileUtils.TFileType.ftFile Then
+                                            If Result And CommonUtils.FileUtils.FileType(FileName) = CommonUtils.FileUtils.TFileType.ftArchive Then
 
                                                 Select Case SendAFileToLife(FileName)
 
-                                                    Case TLiveDocResult.ERR_NONE
+                                                    Case TLiveDocResult.teOk
 
                                                         Result = True
 
-                                                    Case TLiveDocResult.ERR_FILE_ALREADY_EXISTS
+                                                    Case TLiveDocResult.teLiveDocAlreadyExists
 
                                                         MsgBox("The document '" & FileName & "' is already in the Live!Doc List.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Live!Doc SendTo")
 
@@ -122,14 +122,14 @@ Public Class FormMain
                                                         ' added to NumFiles and does not stop the run.
                                                         Result = True
 
-                                                    Case TLiveDocResult.ERR_FILE_IN_USE
+                                                    Case TLiveDocResult.teLiveDocCanNotBeHashed
 
                                                         MsgBox("The document '" & FileName & "' seems to be in use so its content can not be read. " & vbNewLine & _
                                                                "Please release the document before send it to life.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Live!Doc SendTo")
 
                                                         Result = False
 
-                                                    Case TLiveDocResult.ERR_REVISION_FAILED
+                                                    Case TLiveDocResult.teRevisionCanNotBeRegistered
 
                                                         MsgBox("The first revision of the document '" & FileName & "' could not be generated.", MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Live!Doc SendTo")
 
@@ -174,7 +174,7 @@ Public Class FormMain
                     ' this run is written to the list file.
                     If Result Then
 
-                        If Me.LiveDocList.SaveToFile(Configuration.LiveDocListFile) <> TLiveDocResult.ERR_NONE Then
+                        If Me.LiveDocList.SaveToFile(Configuration.LiveDocListFile) <> TLiveDocResult.teOk Then
 
                             MsgBox("The Live!Doc list file could not be saved so the document(s)' life will not be followed.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Live!Doc SendTo")
 
