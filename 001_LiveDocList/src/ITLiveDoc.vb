@@ -280,8 +280,8 @@ Public Class TLiveDocList
 
     Public Function Deleting(ByVal ItemIndex As Integer) As TLiveDocResult
         If (ItemIndex >= 0) And (ItemIndex < Items.Count) Then
-            Items.Item(ItemIndex).Lost = True
             Relocating(ItemIndex, "")
+            Items.Item(ItemIndex).Lost = True
             Return TLiveDocResult.teOk
         End If
         Return TLiveDocResult.teWrongLiveDocIndex

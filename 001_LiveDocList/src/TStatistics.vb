@@ -29,6 +29,8 @@ Public Class TLiveDocDayStatistics
                 StatisticsOfParameter = TotalRelocations
             Case TStatisticParameter.spTotalRevisions
                 StatisticsOfParameter = TotalRevisions
+            Case TStatisticParameter.spTotalCopies
+                StatisticsOfParameter = TotalCopies
             Case TStatisticParameter.spLostTimeInMinutes
                 StatisticsOfParameter = LostTimeInMinutes
             Case TStatisticParameter.spUsageTimeInMinutes
@@ -129,6 +131,9 @@ Public Class TDayStatistics
             Case TStatisticParameter.spTotalRevisions
                 DayOfStatistics.TotalRevisions = DayOfStatistics.TotalRevisions + AccumulationQty
                 Accumulate = DayOfStatistics.TotalRevisions
+            Case TStatisticParameter.spTotalCopies
+                DayOfStatistics.TotalCopies = DayOfStatistics.TotalCopies + AccumulationQty
+                Accumulate = DayOfStatistics.TotalCopies
             Case TStatisticParameter.spLostTimeInMinutes
                 DayOfStatistics.LostTimeInMinutes = DayOfStatistics.LostTimeInMinutes + AccumulationQty
                 Accumulate = DayOfStatistics.LostTimeInMinutes

@@ -50,16 +50,15 @@ Public Module FileUtils
 #End Region
 
     ''' <summary>
-    ''' Looks up the App Paths entry for ApplicationName plus ".exe". If the key is missing,
-    ''' GetValue returns Nothing, ToString throws and the result is ".\". If the key exists but has
-    ''' no Path value, the result is "".
+    ''' Looks up the App Paths entry for ApplicationName plus ".exe". If the key or its Path value
+    ''' is missing, GetValue returns Nothing, ToString throws and the result is ".\".
     ''' </summary>
     Public Function GetApplicationPath(ByVal ApplicationName As String) As String
         Dim temp As String
         Dim KeyName As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\" & ApplicationName & ".exe"
 
         Try
-            temp = My.Computer.Registry.GetValue(KeyName, "Path", "").ToString
+            temp = My.Computer.Registry.GetValue(KeyName, "Path", Nothing).ToString
         Catch ex As Exception
             temp = ".\"
         End Try
