@@ -237,6 +237,7 @@ Public Class FormLiveDocProperties
     End Sub
 
     Private Sub tcGrafica_AfterDraw(ByVal sender As Object, ByVal g As Steema.TeeChart.Drawing.Graphics3D) Handles tcGrafica.AfterDraw
+        DoMarkRevisionsInGraph(g, SelectedLiveDoc.Revisions)
     End Sub
 
 #End Region

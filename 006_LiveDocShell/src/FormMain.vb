@@ -95,7 +95,7 @@ Public Class FormMain
     Visible = False
     BringToFront()
     If Configuration.LoadFromFile(Configuration.DefaultConfigurationFile()) Then
-      If LiveDocList.LoadFromFile(Configuration.LiveDocListFile, Configuration.MaxLiveDocs) = TLiveDocResult.lddrSuccess Then
+      If LiveDocList.LoadFromFile(Configuration.LiveDocListFile, Configuration.MaxLiveDocs) = TLiveDocResult.teOk Then
         ' initialises the main module variables
         Dim LiveDocAction As TLiveDocAction
         Dim LiveDocLink As String

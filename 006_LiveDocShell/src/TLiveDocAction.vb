@@ -9,7 +9,6 @@ laWhereIs = 2
 laCopyLink = 3
 laFindCopies = 4
 End Enum
-Public Delegate Sub PlotterSub(ByVal LiveDoc As TLiveDoc, ByVal Revisions As List(Of TLiveDocRevision))
 ''' <summary>
 ''' This is the base of one action per command. Execute resolves the link to a list item and applies
 ''' the lost-file rule before calling ExecuteAction.
