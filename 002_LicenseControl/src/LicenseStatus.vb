@@ -14,6 +14,9 @@ Public Class TLicenseControl
     Private Const TRIAL_DAYS As Integer = 30
     Private Const NEAR_TO_EXPIRE As Integer = 5
     Private Const DEFAULT_VOLUME_LABEL As String = "VolumeLabel"
+    Public Const MAX_LIVEDOCS_IN_TRIAL_VER As Integer = CommonUtils.CommonConstants.MAXLIVEDOCSINTRIAL
+    ' A negative limit is read as no limit.
+    Public Const MAX_LIVEDOCS_IN_FULL_VER As Integer = -1
 
 
     Public Function GetInstallationDate(ByRef InstallationDate As Date) As Boolean
@@ -81,6 +84,16 @@ Public Class TLicenseControl
         Else
             Return TLicenseStatus.lsTrialActive
         End If
+    End Function
+
+    ''' <summary>
+    ''' Licensed when the stored serial is valid for the machine, otherwise the trial status by the
+    ''' installation date.
+    ''' </summary>
+    Public Function LicenseStatus(ByVal MachineID As String, ByRef DaysToExpire As Integer) As TLicenseStatus
+        DaysToExpire = -1
+        If LicenseStatus(MachineID) = TLicenseStatus.lsLicensed Then Return TLicenseStatus.lsLicensed
+        Return LicenseStatus(DaysToExpire)
     End Function
 
     Public Function LicenseStatus(ByRef DaysToExpire As Integer) As TLicenseStatus

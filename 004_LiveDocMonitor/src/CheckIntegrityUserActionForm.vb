@@ -14,7 +14,7 @@ Public Class CheckIntegrityUserActionForm
         ' Each case sets all five options and checks an enabled default; for a result not listed,
         ' none is checked and Execute can return unknown.
         Select Case aCheckIntegrityResult
-            Case TCheckIntegrityResult.doesNotExist
+            Case TCheckIntegrityResult.cirFileLost
 
                 lblMessage.Text = "Live document '" & LivedocName & "' has dissapeared from its last location (" & P & ") while Live!Doc Monitor was not running."
                 rbIsANewRevision.Enabled = False
@@ -25,7 +25,7 @@ Public Class CheckIntegrityUserActionForm
 
                 rbFindLiveDocManually.Checked = True
 
-            Case TCheckIntegrityResult.contentIsChanged
+            Case TCheckIntegrityResult.cirHashDiffers
                 lblMessage.Text = "The content of the live document '" & LivedocName & "' seems to be changed while Live!Doc Monitor was not running."
                 rbIsANewRevision.Enabled = True
                 rbIsANewName.Enabled = False
@@ -34,7 +34,7 @@ Public Class CheckIntegrityUserActionForm
                 rbFindLiveDocManually.Enabled = True
 
                 rbIsANewRevision.Checked = True
-            Case TCheckIntegrityResult.nameHasChanged
+            Case TCheckIntegrityResult.cirFileNameDiffers
 
                 lblMessage.Text = "The name of the live document '" & LivedocName & "' seems to be changed by '" & NewName & "' while Live!Doc Monitor was not running."
                 rbIsANewRevision.Enabled = False
@@ -54,16 +54,16 @@ Public Class CheckIntegrityUserActionForm
 		Dim Res As DialogResult = ShowDialog()
         If Res = Windows.Forms.DialogResult.OK Then
             DoTheSame = cbDoTheSame.Checked
-            If rbIsANewRevision.Checked Then Return TCheckIntegrityUserAction.isANewRevision
-            If rbIsANewName.Checked Then Return TCheckIntegrityUserAction.isANewName
-            If rbRemoveLiveDoc.Checked Then Return TCheckIntegrityUserAction.removeFromLiveDocList
-            If rbLiveDocIsLost.Checked Then Return TCheckIntegrityUserAction.considerAsLost
-			If rbFindLiveDocManually.Checked Then Return TCheckIntegrityUserAction.findManually
-            Return TCheckIntegrityUserAction.unknown
+            If rbIsANewRevision.Checked Then Return TCheckIntegrityUserAction.ciuaIsANewRevision
+            If rbIsANewName.Checked Then Return TCheckIntegrityUserAction.ciuaIsANewName
+            If rbRemoveLiveDoc.Checked Then Return TCheckIntegrityUserAction.ciuaRemoveLiveDoc
+            If rbLiveDocIsLost.Checked Then Return TCheckIntegrityUserAction.ciuaLiveDocIsLost
+			If rbFindLiveDocManually.Checked Then Return TCheckIntegrityUserAction.ciuaFindLiveDocManually
+            Return TCheckIntegrityUserAction.ciuaNotDefined
 		Else
 			' Any result other than OK, including closing from the title bar, is reported as
 			' aborted.
-			Return TCheckIntegrityUserAction.aborted
+			Return TCheckIntegrityUserAction.ciuaCancelCheck
 		End If
 	End Function
 

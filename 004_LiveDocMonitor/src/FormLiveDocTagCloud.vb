@@ -6,22 +6,22 @@ Public Class FormLiveDocTagCloud
     Private FConfiguration As TConfiguration
     Private FTagClod As New TTagCloud
     Private FSaveAsDialog As New SaveFileDialog
-    Private FStatisticParameter As TStatisticParameter = TStatisticParameter.UsageTime
-    Private FTaggedInformation As TTagCloud.TTaggedInformation = TTagCloud.TTaggedInformation.LiveDocuments
+    Private FStatisticParameter As TStatisticParameter = TStatisticParameter.spUsageTimeInMinutes
+    Private FTaggedInformation As TTagCloud.TTaggedInformation = TTagCloud.TTaggedInformation.tiLiveDocuments
     Const DEFAULT_TAGCLOUD_FILENAME As String = "TagCloud"
 
     Private Function StatisticParameterName(ByVal aStatisticParameter As TStatisticParameter) As String
         Dim Result As String
         Select Case aStatisticParameter
-            Case TStatisticParameter.LostTime
+            Case TStatisticParameter.spLostTimeInMinutes
                 Result = "LostTime"
-            Case TStatisticParameter.Copies
+            Case TStatisticParameter.spTotalCopies
                 Result = "Copies"
-            Case TStatisticParameter.Relocations
+            Case TStatisticParameter.spTotalRelocations
                 Result = "Relocations"
-            Case TStatisticParameter.Revisions
+            Case TStatisticParameter.spTotalRevisions
                 Result = "Revisions"
-            Case TStatisticParameter.UsageTime
+            Case TStatisticParameter.spUsageTimeInMinutes
                 Result = "UsageTime"
             Case Else
                 Result = "Unknown"
@@ -33,12 +33,12 @@ Public Class FormLiveDocTagCloud
         'Create tag cloud
         FTagClod.Clear()
         Select Case aTaggedInformation
-            Case TTagCloud.TTaggedInformation.LiveDocuments
+            Case TTagCloud.TTaggedInformation.tiLiveDocuments
                 'Include all LiveDocs in Tag cloud
                 For Each lLiveDoc As TLiveDoc In FLiveDocList.Items
                     FTagClod.Tags.Add(New TTagItem(lLiveDoc.Name, lLiveDoc.LiveLink, lLiveDoc.DayStatistics.AccumulatedStatistics(aStatisticParameter)))
                 Next
-            Case TTagCloud.TTaggedInformation.Families
+            Case TTagCloud.TTaggedInformation.tiFamilies
                 'Include all families in Tag cloud
                 For Each lFamiliyName As String In FLiveDocList.GetFamilyList
                     ' Families are given "#" as their link.
@@ -68,8 +68,8 @@ Public Class FormLiveDocTagCloud
         ' cloud.
         If SelectItem Then
             'Select itme in combobox
-            rbLiveDocuments.Checked = (aTaggedInformation = TTagCloud.TTaggedInformation.LiveDocuments)
-            rbFamilies.Checked = (aTaggedInformation = TTagCloud.TTaggedInformation.Families)
+            rbLiveDocuments.Checked = (aTaggedInformation = TTagCloud.TTaggedInformation.tiLiveDocuments)
+            rbFamilies.Checked = (aTaggedInformation = TTagCloud.TTaggedInformation.tiFamilies)
         Else
             'Update c=Tag cloud according to the selected statistic parameter
             DoShowHTMLTagCloud(FStatisticParameter, aTaggedInformation)
@@ -84,9 +84,9 @@ Public Class FormLiveDocTagCloud
         FLiveDocList = aLiveDocList
         FConfiguration = aConfiguration
         'Show all LiveDocs
-        DoSelectTaggedInformation(TTagCloud.TTaggedInformation.LiveDocuments, True)
+        DoSelectTaggedInformation(TTagCloud.TTaggedInformation.tiLiveDocuments, True)
         'Show the default statistic parameter
-        DoSelectAStatisticParameter(TStatisticParameter.UsageTime, True)
+        DoSelectAStatisticParameter(TStatisticParameter.spUsageTimeInMinutes, True)
         Me.ShowDialog()
     End Sub
 
@@ -160,13 +160,13 @@ Public Class FormLiveDocTagCloud
 
     Private Sub rbLiveDocuments_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbLiveDocuments.CheckedChanged
         If rbLiveDocuments.Checked Then
-            DoSelectTaggedInformation(TTagCloud.TTaggedInformation.LiveDocuments, False)
+            DoSelectTaggedInformation(TTagCloud.TTaggedInformation.tiLiveDocuments, False)
         End If
     End Sub
 
     Private Sub rbFamilies_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbFamilies.CheckedChanged
         If rbFamilies.Checked Then
-            DoSelectTaggedInformation(TTagCloud.TTaggedInformation.Families, False)
+            DoSelectTaggedInformation(TTagCloud.TTaggedInformation.tiFamilies, False)
         End If
 
     End Sub

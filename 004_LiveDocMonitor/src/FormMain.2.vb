@@ -126,7 +126,7 @@ Partial Public Class FormMain
                     Msg = "A new revision of the file " + FilePath + " has been registered."
                     If SaveTheRevision Then
                         Result = .RegisterARevision(FilePath, RevisionFileName, RevisionDate, Configuration.RevisionsFolder, Configuration.MaxRevisions)
-                        If Result = TLiveDocResult.Success Then
+                        If Result = TLiveDocResult.teOk Then
                             FormLog.DoRegisterLog(Msg)
                             If Configuration.DetailedLog Then
                                 DetailedLog.RecordNewRevision(FilePath, NewHash)
@@ -134,7 +134,7 @@ Partial Public Class FormMain
                         End If
                     Else
                         Result = LiveDocList.RegisterAHashChange(LiveDocIndex, NewHash)
-                        If Result = TLiveDocResult.Success Then FormLog.DoRegisterLog(Msg)
+                        If Result = TLiveDocResult.teOk Then FormLog.DoRegisterLog(Msg)
                     End If
                     ' The list is saved and the notification shown whatever Result was returned.
                     LiveDocList.SaveToFile(Configuration.LiveDocListFile)
@@ -222,7 +222,7 @@ Partial Public Class FormMain
                                             "Do you want to follow its life?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Live!Doc Monitor") = MsgBoxResult.Yes
                     End If
                     If UserAnswer Then
-                        If LiveDocList.SendThisFileToLife(FilePath, Now, True, Configuration.RevisionsFolder, Configuration.MyLiveDocsFolder, Configuration.AutoAssignFamily) = TLiveDocResult.Success Then
+                        If LiveDocList.SendThisFileToLife(FilePath, Now, True, Configuration.RevisionsFolder, Configuration.MyLiveDocsFolder, Configuration.AutoAssignFamily) = TLiveDocResult.teOk Then
                             If Not Configuration.AutoSendFilesOfInterest Then MsgBox("File has been sent to My Live! Documents folder and its life will be followed.", MsgBoxStyle.Information, "Live!Doc Monitor")
                             LiveDocList.SaveToFile(Configuration.LiveDocListFile)
                         Else
@@ -268,7 +268,7 @@ Partial Public Class FormMain
     Private Sub DoManageAFileRenamed(ByVal OldFilePath As String, ByVal NewFilePath As String)
         ' Un archivo ha sido renombrado o movido. Puede tratarse de una copia
         Select Case FileType(NewFilePath)
-            Case FileUtils.TFileType.fleFile
+            Case FileUtils.TFileType.ftArchive
                 Dim FoundLiveDoc As Integer
 
                 FoundLiveDoc = LiveDocList.FindItem(OldFilePath, False, True, False)
@@ -296,7 +296,7 @@ Partial Public Class FormMain
                         End If
                     End If
                 End If
-            Case FileUtils.TFileType.fleFolder
+            Case FileUtils.TFileType.ftFolder
                 ReviewRenamedFolder(OldFilePath, NewFilePath)
         End Select
     End Sub
@@ -420,7 +420,7 @@ Partial Public Class FormMain
         Dim IsLost As Boolean
         Dim WasModified As Boolean
 
-        If FormMain_Utils.IsAFileToConsider(FilePath, Configuration) And FileType(FilePath) = FileUtils.TFileType.fleFile Then
+        If FormMain_Utils.IsAFileToConsider(FilePath, Configuration) And FileType(FilePath) = FileUtils.TFileType.ftArchive Then
             ' Es un archivo a tener en cuenta
             NewHash = GetFileMD5Hash(FilePath)
             FoundInLocation = LiveDocList.FindItem(FilePath, False, True, True)     ' Busca también los perdidos

@@ -19,7 +19,7 @@ Partial Public Class FormMain
         ' Files not yet fully created are left in FilesInCreation and retried on the next tick.
         For Each FileOrFolder As String In FilesInCreation
             Select Case FileUtils.FileType(FileOrFolder)
-                Case FileUtils.TFileType.Ft_FILE
+                Case FileUtils.TFileType.ftArchive
                     If My.Computer.FileSystem.FileExists(FileOrFolder) Then
                         ' treating a file
                         If (FileUtils.FileIsFullyCreated(FileOrFolder)) Then
@@ -30,7 +30,7 @@ Partial Public Class FormMain
                         ' remove vanished file
                         FilesProcessed.Add(FileOrFolder)
                     End If
-                Case FileUtils.TFileType.Ft_FOLDER
+                Case FileUtils.TFileType.ftFolder
                     If My.Computer.FileSystem.DirectoryExists(FileOrFolder) Then
                         ' This is a folder that still exists. Maybe something has been added to it
                         ' after the created event
@@ -118,7 +118,7 @@ Partial Public Class FormMain
     Private Sub OnChanged(ByVal FullPath As String)
         If FormMain_Utils.IsAFileToConsider(FullPath, Configuration) Then
             Select Case FileUtils.FileType(FullPath)
-                Case FileUtils.TFileType.Ft_FILE
+                Case FileUtils.TFileType.ftArchive
                     If Configuration.DetailedLog Then DetailedLog.RecordFileChanged(FullPath, FileUtils.GetFileMD5Hash(FullPath))
 
                     ' Treating files only. Don't care if folders are changed.
@@ -291,12 +291,12 @@ Partial Public Class FormMain
         ' small-list index.
         ImageIndex = ilLiveDocSmallIcons.Images.IndexOfKey(DocExtension)
         If ImageIndex < 0 Then
-            Icon = RegistryUtils.GetIcon(DocExtension, RegistryUtils.TIconSize.IcoSmall)
+            Icon = RegistryUtils.GetIcon(DocExtension, RegistryUtils.TIconSize.isSmall)
             If Not Icon Is Nothing Then
                 ' Add the found icon to the image lists
                 ilLiveDocSmallIcons.Images.Add(DocExtension, Icon)
                 ' Also look for the same icon in its large version ...
-                Icon = RegistryUtils.GetIcon(DocExtension, RegistryUtils.TIconSize.IcoLarge)
+                Icon = RegistryUtils.GetIcon(DocExtension, RegistryUtils.TIconSize.isLarge)
                 If Not Icon Is Nothing Then
                     ilLiveDocLargeIcons.Images.Add(DocExtension, Icon)
                     ' The returned index is taken from the large list but is also used with the
@@ -374,7 +374,7 @@ Partial Public Class FormMain
                     End If
                 End With
                 .Add(aLiveDoc.Age.ToString)
-                .Add(CommonUtils.GeneralUtils.GetReadableTime(aLiveDoc.DayStatistics.AccumulatedStatistics(LiveDocList.TStatisticParameter.spEdition)))
+                .Add(CommonUtils.GeneralUtils.GetReadableTime(aLiveDoc.DayStatistics.AccumulatedStatistics(Global.LiveDocList.TStatisticParameter.spUsageTimeInMinutes)))
             End With
             ' Determine whether a document remains in its Live!Doc Work area 
             ' or it is elsewhere in the file system
@@ -684,7 +684,7 @@ Partial Public Class FormMain
         Dim LiveDocIndex As Integer
 
         For index = 0 To 2
-            OldPreference(index) = FileUtils.TCheckIntegrityUserAction.ucUndefined
+            OldPreference(index) = FileUtils.TCheckIntegrityUserAction.ciuaNotDefined
         Next
 
         ' Documents marked for deletion are collected during the scan and removed after it.
@@ -711,7 +711,7 @@ Partial Public Class FormMain
                     LiveAreaHash = FileUtils.GetFileMD5Hash(LiveDocCurrentLocation)
                     If LiveAreaHash <> LiveDocHash Then
                         ' Live!Doc composition has changed outside Bkmon's notice ...
-                        LoopFlag = (Not DoRequestUserAction(LiveDocIndex, LiveDocCurrentLocation, "", FileUtils.TCheckIntegrityResult.crLiveDocChanged, OldPreference(0)))
+                        LoopFlag = (Not DoRequestUserAction(LiveDocIndex, LiveDocCurrentLocation, "", FileUtils.TCheckIntegrityResult.cirHashDiffers, OldPreference(0)))
                     Else
                         ' Live!Doc seems unaltered with respect to last registered revision;
                         If LiveDoc.Lost Then
@@ -731,10 +731,10 @@ Partial Public Class FormMain
                 ' Only the old parent folder is searched, for a file with the last revision's size
                 ' and the stored hash.
                 If FileUtils.FindAFileWithTheSameHash(LiveDocParentFolder, LastRevisionSize, LiveDocHash, NewHashFileLocation) Then
-                    LoopFlag = Not DoRequestUserAction(LiveDocIndex, LiveDocCurrentLocation, NewHashFileLocation, FileUtils.TCheckIntegrityResult.crLiveDocMoved, OldPreference(1))
+                    LoopFlag = Not DoRequestUserAction(LiveDocIndex, LiveDocCurrentLocation, NewHashFileLocation, FileUtils.TCheckIntegrityResult.cirFileNameDiffers, OldPreference(1))
                 Else
 
-                    LoopFlag = Not DoRequestUserAction(LiveDocIndex, LiveDocCurrentLocation, "", FileUtils.TCheckIntegrityResult.crLiveDocVanished, OldPreference(2))
+                    LoopFlag = Not DoRequestUserAction(LiveDocIndex, LiveDocCurrentLocation, "", FileUtils.TCheckIntegrityResult.cirFileLost, OldPreference(2))
                 End If
             End If
             LiveDocIndex += 1
@@ -759,7 +759,7 @@ Partial Public Class FormMain
         ' False.
         If (LiveDocIndex >= 0 And LiveDocIndex < LiveDocList.Items.Count) Then
             Select Case UserAction
-                Case FileUtils.TCheckIntegrityUserAction.ucKeepAllButKeepThisOne
+                Case FileUtils.TCheckIntegrityUserAction.ciuaIsANewRevision
                     ' Registering a revision of the file
                     Dim RevisionDate As DateTime
                     ' The revision is dated by the file's last write time, not by the time of the
@@ -768,19 +768,19 @@ Partial Public Class FormMain
                     DoRegisterARevision(LiveDocIndex, FilePath, RevisionDate, True)
                     If LiveDocList.Items(LiveDocIndex).Lost Then DoManageARecovery(LiveDocIndex, FilePath)
                     Return True
-                Case FileUtils.TCheckIntegrityUserAction.ucMoveAndIgnore
+                Case FileUtils.TCheckIntegrityUserAction.ciuaIsANewName
                     ' Registering a relocation / move of the file
                     DoRegisterARelocation(LiveDocIndex, NewFilePath)
                     Return True
-                Case FileUtils.TCheckIntegrityUserAction.ucDeleteAndIgnore
+                Case FileUtils.TCheckIntegrityUserAction.ciuaRemoveLiveDoc
                     ' Removing the Live!Doc waiting until the full list is revised.
                     LiveDocIndexToDelete.Add(LiveDocIndex)
                     Return True
-                Case FileUtils.TCheckIntegrityUserAction.ucDeclareAsVanished
+                Case FileUtils.TCheckIntegrityUserAction.ciuaLiveDocIsLost
                     ' Registering the Live!Doc as lost
                     DoRegisterADeletion(LiveDocIndex)
                     Return True
-                Case FileUtils.TCheckIntegrityUserAction.ucFindManually
+                Case FileUtils.TCheckIntegrityUserAction.ciuaFindLiveDocManually
                     ' Handles search for the live doc through the file system
                     Return DoFindLiveDocManually(LiveDocIndex)
                 Case Else
@@ -788,15 +788,15 @@ Partial Public Class FormMain
         End If
     End Function
 
-    Private Function DoCleanUpRevisions() As LiveDocList.TLiveDocResult
+    Private Function DoCleanUpRevisions() As Global.LiveDocList.TLiveDocResult
         Dim LiveDoc As LiveDocList.TLiveDoc
 
-        DoCleanUpRevisions = LiveDocList.TLiveDocResult.ldSuccess
+        DoCleanUpRevisions = Global.LiveDocList.TLiveDocResult.teOk
         For Each LiveDoc In LiveDocList.Items
             ' One failing document sets the overall result, but the remaining documents are still
             ' cleaned. The list is saved in every case.
-            If Not (LiveDoc.CleanUpExceededRevisions(Configuration.RevisionsFolder, Configuration.MaxRevisions) = LiveDocList.TLiveDocResult.ldSuccess) Then
-                DoCleanUpRevisions = LiveDocList.TLiveDocResult.ldFailure_NothingFound
+            If Not (LiveDoc.CleanUpExceededRevisions(Configuration.RevisionsFolder, Configuration.MaxRevisions) = Global.LiveDocList.TLiveDocResult.teOk) Then
+                DoCleanUpRevisions = Global.LiveDocList.TLiveDocResult.teLiveDocNotExist
             End If
         Next
         LiveDocList.SaveToFile(Configuration.LiveDocListFile)

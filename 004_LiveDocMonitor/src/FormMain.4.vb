@@ -341,30 +341,30 @@ Partial Public Class FormMain
                         Dim FormRevisionAction As New FormRevisionAction
                         FormRevisionAction.Setup(aRevision.RevisionDate)
                         Select Case FormRevisionAction.Execute
-                            Case FileUtils.TRevisionAction.ractOpenRevision
+                            Case FileUtils.TRevisionAction.raReviewIt
                                 FileUtils.OpenDocument(aRevision.FilePath)
 
-                            Case FileUtils.TRevisionAction.ractRestoreRevision
+                            Case FileUtils.TRevisionAction.raSetAsCurrent
                                 Select Case aLiveDoc.BackToARevision(aRevisionIndex)
-                                    Case TLiveDocResult.ldrNoResult
+                                    Case TLiveDocResult.teOk
                                         MsgBox("The selected revision has become the current live document.", MsgBoxStyle.Information, "Live!Doc Monitor")
-                                    Case TLiveDocResult.ldrRevisionAlreadyRemoved
+                                    Case TLiveDocResult.teWrongLiveDocIndex
                                         MsgBox("The selected revisions seems to be removed from the list so it could not be set as the current document.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
-                                    Case TLiveDocResult.ldrCurrentFileIsInUse
+                                    Case TLiveDocResult.teRevisionCanNotBeRegistered
                                         MsgBox("The current document seems to be currently in use." + ControlChars.NewLine + _
                                                "Please close it before trying to set the revision as the current document.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
                                 End Select
 
-                            Case FileUtils.TRevisionAction.ractRemoveRevision
+                            Case FileUtils.TRevisionAction.raRemoveIt
                                 ' The list is saved only when the removal succeeds.
                                 Select Case aLiveDoc.RemoveARevision(aRevisionIndex, True, True)
-                                    Case TLiveDocResult.ldrNoResult
+                                    Case TLiveDocResult.teOk
                                         MsgBox("The selected revision has been successfully removed.", MsgBoxStyle.Information, "Live!Doc Monitor")
                                         Me.LiveDocList.SaveToFile(Configuration.LiveDocListFile)
-                                    Case TLiveDocResult.ldrRevisionAlreadyRemoved
+                                    Case TLiveDocResult.teWrongLiveDocIndex
                                         MsgBox("The selected revisions seems to be yet removed.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
-                                    Case TLiveDocResult.ldrFileIsInUse,
-                                         TLiveDocResult.ldrFileAccessForbidden
+                                    Case TLiveDocResult.teLiveDocNotExist,
+                                         TLiveDocResult.teLiveDocNotExist
                                         MsgBox("The revision file seems to be currently in use." + ControlChars.NewLine + _
                                                "Please close it before trying to remove it.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
                                 End Select
@@ -380,7 +380,7 @@ Partial Public Class FormMain
                               "Do you want to remove it from the list?", MsgBoxStyle.YesNo, "Live!Doc Monitor") = MsgBoxResult.Yes Then
                         ' The revision file is already gone here, so only a successful unlisting
                         ' is saved.
-                        If aLiveDoc.RemoveARevision(aRevisionIndex, True, False) = TLiveDocResult.ldrNoResult Then
+                        If aLiveDoc.RemoveARevision(aRevisionIndex, True, False) = TLiveDocResult.teOk Then
                             Me.LiveDocList.SaveToFile(Configuration.LiveDocListFile)
                         End If
                     End If
@@ -634,9 +634,9 @@ Partial Public Class FormMain
                   Or (Not SizeWasLimited And RevisionsOptions.RevisionsFolder.Limit) Then
                     Answer = MsgBox("Do you really want to apply revisions folder limits now?", MsgBoxStyle.YesNo, "Live!Doc Monitor")
                     If Answer = MsgBoxResult.Yes Then
-                        ' ldrNoResult is the only result treated as a successful clean-up.
+                        ' teOk is the only result treated as a successful clean-up.
                         LiveDocResult = Me.DoCleanUpRevisions()
-                        If LiveDocResult = TLiveDocResult.ldrNoResult Then
+                        If LiveDocResult = TLiveDocResult.teOk Then
                             MsgBox("Revisions folders were successfully cleaned up", MsgBoxStyle.Information, "Live!Doc Monitor")
                         Else
                             MsgBox("Revisions folders were not successfully cleaned up. " + ControlChars.NewLine + _
@@ -695,19 +695,19 @@ Partial Public Class FormMain
 
         Select Case LicenseStatus
 
-            Case TLicenseStatus.stValidLicense
+            Case TLicenseStatus.lsLicensed
                 ' The license is valid
                 MaxLiveDocs = TLicenseControl.MAX_LIVEDOCS_IN_FULL_VER
                 Return True
 
-            Case TLicenseStatus.stValidTrial
+            Case TLicenseStatus.lsTrialActive
                 MsgBox("This trial version is limited to " + TLicenseControl.MAX_LIVEDOCS_IN_TRIAL_VER.ToString + " live documents." + ControlChars.NewLine + ControlChars.NewLine + _
                        "In order to register your copy and get a notification for each new release, please send your machine ID (" + MachineID + ") to support@vendor.example", _
                        MsgBoxStyle.Information, "Live!Doc Monitor")
                 MaxLiveDocs = TLicenseControl.MAX_LIVEDOCS_IN_TRIAL_VER
                 Return True
 
-            Case TLicenseStatus.stExpiredSoon
+            Case TLicenseStatus.lsTrialNearToExpire
 
                 MsgBox("Your license will expire in " + DaysBeforeExpiring.ToString + " days." + ControlChars.NewLine + _
                        "Please contact your supplier to get the full version of Live!Doc Monitor now.", _
@@ -715,7 +715,7 @@ Partial Public Class FormMain
                 MaxLiveDocs = TLicenseControl.MAX_LIVEDOCS_IN_FULL_VER
                 Return True
 
-            Case TLicenseStatus.stExpiredLicense
+            Case TLicenseStatus.lsTrialExpired
 
                 MsgBox("Your license has expired so Live!Doc Monitor can not be started." + ControlChars.NewLine + _
                        "Please contact to support@vendor.example to get the full version of Live!Doc Monitor now.", _
@@ -723,7 +723,7 @@ Partial Public Class FormMain
                 MaxLiveDocs = 0
                 Return False
 
-            Case TLicenseStatus.stCorruptedLicense
+            Case TLicenseStatus.lsCorrupted
 
                 MsgBox("Your license seems to be corrupted so Live!Doc Monitor can not be started." + ControlChars.NewLine + _
                        "In order to fix this issue, please send your machine ID (" + MachineID + ") to support@vendor.example", _
@@ -747,10 +747,10 @@ Partial Public Class FormMain
         Dim IsUserAnswerRegistered As Boolean
 
         RequiredAction = Nothing
-        ' StoppedByTheUser in DoThisAction means no answer has been remembered yet, so the dialog
+        ' ciuaNotDefined in DoThisAction means no answer has been remembered yet, so the dialog
         ' is shown. Once the user registers an answer, DoThisAction keeps it through ByRef and
         ' later calls reuse it without asking.
-        If DoThisAction = FileUtils.TCheckIntegrityUserAction.StoppedByTheUser Then
+        If DoThisAction = FileUtils.TCheckIntegrityUserAction.ciuaNotDefined Then
 
             ' Ask the first time
             CheckIntegrityUserActionForm = New CheckIntegrityUserActionForm
@@ -760,12 +760,12 @@ Partial Public Class FormMain
             End With
 
             ' An answer that is not registered applies to this file only and leaves DoThisAction
-            ' as StoppedByTheUser, so the next file asks again.
+            ' as ciuaNotDefined, so the next file asks again.
             If IsUserAnswerRegistered Then
                 DoThisAction = RequiredAction
             End If
 
-            If RequiredAction = FileUtils.TCheckIntegrityUserAction.ActionIgnore Then
+            If RequiredAction = FileUtils.TCheckIntegrityUserAction.ciuaCancelCheck Then
                 Return False
             End If
 
@@ -773,10 +773,10 @@ Partial Public Class FormMain
             RequiredAction = DoThisAction
         End If
 
-        ' The action runs only when it is neither ActionIgnore nor StoppedByTheUser; AndAlso keeps
+        ' The action runs only when it is neither ciuaCancelCheck nor ciuaNotDefined; AndAlso keeps
         ' DoExecuteUserAction from being called otherwise.
-        Return (RequiredAction <> FileUtils.TCheckIntegrityUserAction.ActionIgnore) _
-            And (RequiredAction <> FileUtils.TCheckIntegrityUserAction.StoppedByTheUser) _
+        Return (RequiredAction <> FileUtils.TCheckIntegrityUserAction.ciuaCancelCheck) _
+            And (RequiredAction <> FileUtils.TCheckIntegrityUserAction.ciuaNotDefined) _
             AndAlso DoExecuteUserAction(LiveDocIndex, FilePath, NewFilePath, RequiredAction)
 
     End Function
@@ -803,7 +803,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub DoSelectALiveDocIcon(ByRef LiveDocItem As ListViewItem, ByVal Highlight As Boolean)
+    Private Sub DoSelectALiveDocIcon(ByVal LiveDocItem As ListViewItem, ByVal Highlight As Boolean)
 
         Dim SelectedItemIndex As Integer
         Dim aLiveDoc As TLiveDoc
@@ -865,7 +865,7 @@ Partial Public Class FormMain
         If LiveDocItemIndex >= 0 And LiveDocItemIndex < Me.lvLiveDocuments.Items.Count Then
             Me.DoSelectALiveDocIcon(Me.lvLiveDocuments.Items(LiveDocItemIndex), Highlight)
         Else
-            Me.DoSelectALiveDocIcon(Nothing, False)
+            Me.DoSelectALiveDocIcon(CType(Nothing, ListViewItem), False)
         End If
 
     End Sub

@@ -20,7 +20,6 @@ Partial Public Class FormMain
         vmSmallIcons
         vmList
     End Enum
-    Private Const RELEASE_NEWS_MAIN_FILE As String = "http://www.product-site.example/ReleaseNews_v14.html"
 
 #End Region
 #Region "Live document launching"
@@ -33,16 +32,16 @@ Partial Public Class FormMain
         For Each FilePath As String In FilePathsList
             Select Case LiveDocList.SendThisFileToLife(FilePath, Now, True, Configuration.RevisionsFolder,
                                                        Configuration.MyLiveDocsFolder, Configuration.AutoAssignFamily)
-                Case TLiveDocResult.ldrAlreadyInList
+                Case TLiveDocResult.teLiveDocAlreadyExists
                     MsgBox(FilePath & " is yet a live! document so it will not be considered again.",
                            MsgBoxStyle.Information, "Live!Doc Monitor")
                     Continue For
-                Case TLiveDocResult.ldrNotAccesible
+                Case TLiveDocResult.teLiveDocCanNotBeHashed
                     MsgBox(FilePath & " seems to be currently in use so it can not be sent to life." & vbNewLine &
                             "Please close the application that is using it and try again.",
                             MsgBoxStyle.Exclamation, "Live!Doc Monitor")
                     Continue For
-                Case TLiveDocResult.ldrSuccess
+                Case TLiveDocResult.teOk
                     'Ok, no error
                 Case Else
                     ' Any other result skips the file silently. It is not counted and not
@@ -198,7 +197,7 @@ Partial Public Class FormMain
                     End If
                 End If
                 'Live!Doc List
-                If LiveDocList.LoadFromFile(Configuration.LiveDocListFile, LiveDocsCouldBeLimited, Configuration.MaxLiveDocs) = TLiveDocResult.ldrSuccess Then
+                If LiveDocList.LoadFromFile(Configuration.LiveDocListFile, LiveDocsCouldBeLimited, Configuration.MaxLiveDocs) = TLiveDocResult.teOk Then
                     If LiveDocsCouldBeLimited Then
                         MsgBox("Your Live!Doc file has been limited to " & Configuration.MaxLiveDocs & " live documents." & vbNewLine &
                                "A backup of your previous file has been generated in the Live!Doc Monitor application's folder.", _
@@ -270,9 +269,9 @@ Partial Public Class FormMain
     Private Sub DoUpdateLiveDocStatistics(ByVal aDay As DateTime, ByVal StatisticsTimeInMinutes As Integer)
         For Each LiveDoc As TLiveDoc In LiveDocList.Items
             If LiveDoc.Lost Then
-                LiveDoc.DayStatistics.Accumulate(aDay, TStatisticParameter.spzLost, StatisticsTimeInMinutes)
+                LiveDoc.DayStatistics.Accumulate(aDay, TStatisticParameter.spLostTimeInMinutes, StatisticsTimeInMinutes)
             ElseIf Not FileIsFullyCreated(LiveDoc.CurrentLocation(False).FilePath) Then
-                LiveDoc.DayStatistics.Accumulate(aDay, TStatisticParameter.spzIncomplete, StatisticsTimeInMinutes)
+                LiveDoc.DayStatistics.Accumulate(aDay, TStatisticParameter.spUsageTimeInMinutes, StatisticsTimeInMinutes)
             End If
         Next
     End Sub

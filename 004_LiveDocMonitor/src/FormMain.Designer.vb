@@ -92,7 +92,7 @@ Partial Class FormMain
         '
         Me.MainFSWatcher.EnableRaisingEvents = True
         Me.MainFSWatcher.IncludeSubdirectories = True
-        Me.MainFSWatcher.Path = "c:\"
+        Me.MainFSWatcher.Path = "."
         Me.MainFSWatcher.SynchronizingObject = Me
         '
         'FilesCreatedReview
@@ -152,7 +152,7 @@ Partial Class FormMain
         '
         Me.LiveDocList_FSWatcher.EnableRaisingEvents = True
         Me.LiveDocList_FSWatcher.IncludeSubdirectories = True
-        Me.LiveDocList_FSWatcher.Path = "c:\"
+        Me.LiveDocList_FSWatcher.Path = "."
         Me.LiveDocList_FSWatcher.SynchronizingObject = Me
         '
         'StatisticsUpdateTimer

@@ -45,7 +45,7 @@ Public Class FormPublishTagCloud
         Dim xSelectedFile As String = tbAutomaticTagCloudFilePath.Text
         ' The current path seeds the picker, and the text box changes only when a selection is
         ' reported.
-        If FileUtils.DoSelectAFileOrFolder(FileUtils.TFileType.FileType_File, "Select the automatic tag cloud file :", xSelectedFile) Then
+        If FileUtils.DoSelectAFileOrFolder(FileUtils.TFileType.ftArchive, "Select the automatic tag cloud file :", xSelectedFile) Then
             tbAutomaticTagCloudFilePath.Text = xSelectedFile
         End If
     End Sub

@@ -9,22 +9,22 @@ Public Class FormRevisionAction
     End Sub
 
     ''' <summary>
-    ''' Anything other than OK, including a frame close, returns UnknownAction. So does OK with no
+    ''' Anything other than OK, including a frame close, returns raNothing. So does OK with no
     ''' option checked.
     ''' </summary>
     Public Function Execute() As FileUtils.TRevisionAction
         If ShowDialog() = Windows.Forms.DialogResult.OK Then
             If rbReviewIt.Checked Then
-                Return FileUtils.TRevisionAction.RevisionAction_ReviewIt
+                Return FileUtils.TRevisionAction.raReviewIt
             ElseIf rbSetAsCurrent.Checked Then
-                Return FileUtils.TRevisionAction.RevisionAction_SetAsCurrent
+                Return FileUtils.TRevisionAction.raSetAsCurrent
             ElseIf rbRemove.Checked Then
-                Return FileUtils.TRevisionAction.RevisionAction_DeleteRevision
+                Return FileUtils.TRevisionAction.raRemoveIt
             Else
-                Return FileUtils.TRevisionAction.RevisionAction_UnknownAction
+                Return FileUtils.TRevisionAction.raNothing
             End If
         Else
-            Return FileUtils.TRevisionAction.RevisionAction_UnknownAction
+            Return FileUtils.TRevisionAction.raNothing
         End If
     End Function
 

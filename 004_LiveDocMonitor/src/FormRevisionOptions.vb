@@ -40,13 +40,13 @@ Public Class FormRevisionOptions
     Private Function GetSizeInUnits(ByVal aSizeInBytes As Double, _
                                     ByVal SizeUnits As TLiveDocRevisionOptions.TSizeUnits) As Double
         Select Case SizeUnits
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsBytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuBytes
                 Return aSizeInBytes
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsKbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuKbytes
                 Return (aSizeInBytes / 1024)
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsMbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuMbytes
                 Return (aSizeInBytes / 1048576)
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsGbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuGbytes
                 Return (aSizeInBytes / 1073741824)
             Case Else
                 Return (0)
@@ -59,13 +59,13 @@ Public Class FormRevisionOptions
     ''' </summary>
     Private Function GetIncrementScaleForUnits(ByVal SizeUnit As TLiveDocRevisionOptions.TSizeUnits) As Double
         Select Case SizeUnit
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsBytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuBytes
                 Return 100
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsKbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuKbytes
                 Return 10
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsMbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuMbytes
                 Return 0.1
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsGbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuGbytes
                 Return 0.01
             Case Else
                 Return 1
@@ -78,13 +78,13 @@ Public Class FormRevisionOptions
     ''' </summary>
     Private Function GetDecimalPlacesForUnits(ByVal SizeUnit As TLiveDocRevisionOptions.TSizeUnits) As Double
         Select Case SizeUnit
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsBytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuBytes
                 Return 0
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsKbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuKbytes
                 Return 1
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsMbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuMbytes
                 Return 2
-            Case TLiveDocRevisionOptions.TSizeUnits.unitsGbytes
+            Case TLiveDocRevisionOptions.TSizeUnits.rfsuGbytes
                 Return 2
             Case Else
                 Return 0
