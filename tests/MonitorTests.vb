@@ -1,0 +1,113 @@
+Imports System.IO
+Imports System.Reflection
+Imports CommonUtils
+Imports LicenseControl
+Imports LiveDocList
+Imports LiveDocMonitor
+Imports Xunit
+
+''' <summary>
+''' The rules of Live!Doc Monitor's start, through the monitor's own code where no dialog opens.
+''' </summary>
+Public Class MonitorTests
+
+    Private Shared Function Run(ByVal Monitor As FormMain, ByVal Name As String, ParamArray Args As Object()) As Object
+        Return GetType(FormMain).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Monitor, Args)
+    End Function
+
+    ''' <summary>
+    ''' A monitor whose configuration points at a list in the test folder holding the given files.
+    ''' </summary>
+    Private Shared Function MonitorOf(ByVal Folder As TempFolder, ParamArray Files As String()) As FormMain
+        Dim Monitor As New FormMain
+        With Monitor.Configuration
+            .LiveDocListFile = Folder.PathOf("Live!Doc List.xml")
+            .RevisionsFolder = Folder.PathOf("Revisions")
+            .MyLiveDocsFolder = Folder.PathOf("My Live! Documents")
+            .ShowNotifications = False
+        End With
+        For Each FilePath As String In Files
+            Monitor.LiveDocList.SendThisFileToLife(FilePath, Now.AddMinutes(-1), True, Monitor.Configuration.RevisionsFolder, Monitor.Configuration.MyLiveDocsFolder, False)
+        Next
+        Return Monitor
+    End Function
+
+    <Fact>
+    Public Sub TheLicenceIsATrialWhileLiveDocLicIsThereAndCorruptedWithoutIt()
+        Using Folder As New TempFolder
+            Dim Licence As New TLicenseControl
+            Dim MachineID As String = Licence.GetMachineID()
+            Dim Days As Integer
+            Assert.Equal(TLicenseStatus.lsCorrupted, Licence.LicenseStatus(MachineID, Days))
+            File.WriteAllText(Folder.PathOf("Live!Doc.lic"), "not a serial")
+            Assert.Equal(TLicenseStatus.lsTrialActive, Licence.LicenseStatus(MachineID, Days))
+            Assert.Equal(31, Days)
+            Assert.Equal(5, TLicenseControl.MAX_LIVEDOCS_IN_TRIAL_VER)
+            Assert.True(TLicenseControl.MAX_LIVEDOCS_IN_FULL_VER < 0)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ATrialListOverTheLimitIsCutToFiveWithItsBackup()
+        Using Folder As New TempFolder
+            Dim Files As String() = Enumerable.Range(1, 7).Select(Function(I) Folder.File("area/d" & I & ".txt", "doc " & I)).ToArray()
+            MonitorOf(Folder, Files).LiveDocList.SaveToFile(Folder.PathOf("Live!Doc List.xml"))
+            Dim List As New TLiveDocList
+            Dim BackedUp As Boolean
+            Assert.Equal(TLiveDocResult.teOk, List.LoadFromFile(Folder.PathOf("Live!Doc List.xml"), BackedUp, TLicenseControl.MAX_LIVEDOCS_IN_TRIAL_VER))
+            Assert.True(BackedUp)
+            Assert.Equal(5, List.Items.Count)
+            Assert.True(File.Exists(Folder.PathOf("Live!Doc List.xml.backup")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheIntegrityCheckRecoversALostDocumentThatIsBackAndLeavesAnUnchangedOneAlone()
+        Using Folder As New TempFolder
+            Dim Back As String = Folder.File("area/back.txt", "back")
+            Dim Monitor As FormMain = MonitorOf(Folder, Back, Folder.File("area/same.txt", "same"))
+            Monitor.LiveDocList.Deleting(0)
+            Run(Monitor, "DoCheckLiveDocsIntegrity")
+            Assert.False(Monitor.LiveDocList.Items(0).Lost)
+            Assert.Equal(Back, Monitor.LiveDocList.Items(0).CurrentLocation(False).FilePath)
+            Assert.Single(Monitor.LiveDocList.Items(1).Locations)
+            Assert.Single(Monitor.LiveDocList.Items(1).Revisions)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ARememberedAnswerIsCarriedOutWithoutAskingAndCancelStopsTheCheck()
+        Using Folder As New TempFolder
+            Dim Changed As String = Folder.File("area/changed.txt", "first")
+            Dim Moved As String = Folder.File("area/moved.txt", "moved")
+            Dim Gone As String = Folder.File("area/gone.txt", "gone")
+            Dim Monitor As FormMain = MonitorOf(Folder, Changed, Moved, Gone)
+            File.WriteAllText(Changed, "second")
+            File.SetLastWriteTime(Changed, Now.AddHours(1))
+            File.Move(Moved, Folder.PathOf("area/renamed.txt"))
+
+            Dim Args As Object() = {0, Changed, "", FileUtils.TCheckIntegrityResult.cirHashDiffers, FileUtils.TCheckIntegrityUserAction.ciuaIsANewRevision}
+            Assert.True(CBool(Run(Monitor, "DoRequestUserAction", Args)))
+            Assert.Equal(2, Monitor.LiveDocList.Items(0).Revisions.Count)
+            Assert.Equal(FileUtils.GetFileMD5Hash(Changed), Monitor.LiveDocList.Items(0).CurrentHash())
+
+            Args = {1, Moved, Folder.PathOf("area/renamed.txt"), FileUtils.TCheckIntegrityResult.cirFileNameDiffers, FileUtils.TCheckIntegrityUserAction.ciuaIsANewName}
+            Assert.True(CBool(Run(Monitor, "DoRequestUserAction", Args)))
+            Assert.Equal(Folder.PathOf("area/renamed.txt"), Monitor.LiveDocList.Items(1).CurrentLocation(False).FilePath)
+
+            Args = {2, Gone, "", FileUtils.TCheckIntegrityResult.cirFileLost, FileUtils.TCheckIntegrityUserAction.ciuaLiveDocIsLost}
+            Assert.True(CBool(Run(Monitor, "DoRequestUserAction", Args)))
+            Assert.True(Monitor.LiveDocList.Items(2).Lost)
+
+            Args = {2, Gone, "", FileUtils.TCheckIntegrityResult.cirFileLost, FileUtils.TCheckIntegrityUserAction.ciuaRemoveLiveDoc}
+            Assert.True(CBool(Run(Monitor, "DoRequestUserAction", Args)))
+            Args = {0, Changed, "", FileUtils.TCheckIntegrityResult.cirHashDiffers, FileUtils.TCheckIntegrityUserAction.ciuaCancelCheck}
+            Assert.False(CBool(Run(Monitor, "DoRequestUserAction", Args)))
+
+            Dim Saved As New TLiveDocList
+            Saved.LoadFromFile(Folder.PathOf("Live!Doc List.xml"))
+            Assert.True(Saved.Items(2).Lost)
+        End Using
+    End Sub
+
+End Class
