@@ -29,22 +29,30 @@ Public Class FormLiveDocTagCloud
         Return Result
     End Function
 
-    Private Sub DoShowHTMLTagCloud(ByVal aStatisticParameter As TStatisticParameter, ByVal aTaggedInformation As TTagCloud.TTaggedInformation)
-        'Create tag cloud
-        FTagClod.Clear()
+    ''' <summary>
+    ''' Adds a tag for each live document or family, weighted by the statistic. The monitor also
+    ''' uses it to publish the automatic tag cloud.
+    ''' </summary>
+    Friend Shared Sub DoFillTagCloud(ByVal aTagCloud As TTagCloud, ByVal aLiveDocList As TLiveDocList, ByVal aStatisticParameter As TStatisticParameter, ByVal aTaggedInformation As TTagCloud.TTaggedInformation)
         Select Case aTaggedInformation
             Case TTagCloud.TTaggedInformation.tiLiveDocuments
                 'Include all LiveDocs in Tag cloud
-                For Each lLiveDoc As TLiveDoc In FLiveDocList.Items
-                    FTagClod.Tags.Add(New TTagItem(lLiveDoc.Name, lLiveDoc.LiveLink, lLiveDoc.DayStatistics.AccumulatedStatistics(aStatisticParameter)))
+                For Each lLiveDoc As TLiveDoc In aLiveDocList.Items
+                    aTagCloud.Tags.Add(New TTagItem(lLiveDoc.Name, lLiveDoc.LiveLink, lLiveDoc.DayStatistics.AccumulatedStatistics(aStatisticParameter)))
                 Next
             Case TTagCloud.TTaggedInformation.tiFamilies
                 'Include all families in Tag cloud
-                For Each lFamiliyName As String In FLiveDocList.GetFamilyList
+                For Each lFamiliyName As String In aLiveDocList.GetFamilyList
                     ' Families are given "#" as their link.
-                    FTagClod.Tags.Add(New TTagItem(lFamiliyName, "#", FLiveDocList.GetFamiliyAccumulatedStatistics(lFamiliyName, aStatisticParameter)))
+                    aTagCloud.Tags.Add(New TTagItem(lFamiliyName, "#", aLiveDocList.GetFamiliyAccumulatedStatistics(lFamiliyName, aStatisticParameter)))
                 Next
         End Select
+    End Sub
+
+    Private Sub DoShowHTMLTagCloud(ByVal aStatisticParameter As TStatisticParameter, ByVal aTaggedInformation As TTagCloud.TTaggedInformation)
+        'Create tag cloud
+        FTagClod.Clear()
+        DoFillTagCloud(FTagClod, FLiveDocList, aStatisticParameter, aTaggedInformation)
         'Show Tag cloud in navigation control
         FTagClod.Show(wbLiveDocTagCloud, 0)
     End Sub

@@ -49,7 +49,7 @@ Partial Public Class FormMain
             LiveDocList.Relocating(LiveDocIndex, NewFullPath)
             FormLog.DoRegisterLog(FileName + " has been moved to " + NewFullPath)
             ' The list is saved after every single relocation.
-            LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+            DoSaveLiveDocList()
         End If
     End Sub
 
@@ -78,7 +78,7 @@ Partial Public Class FormMain
             FileName = My.Computer.FileSystem.GetName(OldFullPath)
             LiveDocList.Deleting(LiveDocIndex)
             FormLog.DoRegisterLog(FileName + " has been deleted")
-            LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+            DoSaveLiveDocList()
         End If
     End Sub
 
@@ -90,7 +90,7 @@ Partial Public Class FormMain
             FileName = My.Computer.FileSystem.GetName(LiveDocList.Items(LiveDocIndex).CurrentLocation(True).FilePath)
             LiveDocList.DeletingACopy(LiveDocIndex, CopyItem)
             FormLog.DoRegisterLog(CopyItem.FilePath + ", that is a copy of " + FileName + " has been deleted")
-            LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+            DoSaveLiveDocList()
         End If
     End Sub
 
@@ -102,7 +102,7 @@ Partial Public Class FormMain
             LiveDocList.Copying(CopiedLiveDocIndex, FileCopyPath)
             FormLog.DoRegisterLog("A new copy of the file " + FileName + " has been detected in " + FileCopyPath)
             If Configuration.DetailedLog Then DetailedLog.RecordCopyDetected(FileName, FileCopyPath)
-            LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+            DoSaveLiveDocList()
         End If
     End Sub
 
@@ -137,7 +137,7 @@ Partial Public Class FormMain
                         If Result = TLiveDocResult.teOk Then FormLog.DoRegisterLog(Msg)
                     End If
                     ' The list is saved and the notification shown whatever Result was returned.
-                    LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+                    DoSaveLiveDocList()
                     If Configuration.ShowNotifications Then FormMain_Utils.ShowNotificationBalloon(Msg)
                 End If
             End With
@@ -224,7 +224,7 @@ Partial Public Class FormMain
                     If UserAnswer Then
                         If LiveDocList.SendThisFileToLife(FilePath, Now, True, Configuration.RevisionsFolder, Configuration.MyLiveDocsFolder, Configuration.AutoAssignFamily) = TLiveDocResult.teOk Then
                             If Not Configuration.AutoSendFilesOfInterest Then MsgBox("File has been sent to My Live! Documents folder and its life will be followed.", MsgBoxStyle.Information, "Live!Doc Monitor")
-                            LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+                            DoSaveLiveDocList()
                         Else
                             MsgBox("The document could not be registered to be followed. Please check the Live!Doc Monitor configuration file.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
                         End If
@@ -305,6 +305,9 @@ Partial Public Class FormMain
         ' Actualiza el listado
         LiveDocList.SaveToFile(Configuration.LiveDocListFile)
         If Configuration.PublishAutomaticTagCloud Then
+            Dim TagCloud As New TTagCloud
+            FormLiveDocTagCloud.DoFillTagCloud(TagCloud, LiveDocList, Configuration.AutomaticTagCloudParameter, Configuration.AutomaticTagCloudTagInfo)
+            TagCloud.SaveToHTML(Configuration.AutomaticTagCloudFilePath, 0)
         End If
     End Sub
 
@@ -439,7 +442,7 @@ Partial Public Class FormMain
                     End If
                     ' Si ha sido modificado es una nueva revisión
                     DoRegisterARevision(FoundInLocation, FilePath, Now, True)
-                    LiveDocList.SaveToFile(Configuration.LiveDocListFile)       'Lo graba porque buscará sólo en la lista guardada
+                    DoSaveLiveDocList()       'Lo graba porque buscará sólo en la lista guardada
                 End If
             Else
                 ' No es un archivo original llegado a Live!Doc. Verifica si puede ser una copia
@@ -454,7 +457,7 @@ Partial Public Class FormMain
                         aLiveDoc.Lost = False
                     End If
                     DoRegisterACopy(FoundInCopy, FilePath)
-                    LiveDocList.SaveToFile(Configuration.LiveDocListFile)      'Lo graba porque buscará sólo en la lista guardada
+                    DoSaveLiveDocList()      'Lo graba porque buscará sólo en la lista guardada
                 End If
             End If
         End If

@@ -581,7 +581,7 @@ Partial Public Class FormMain
             DeletionDelay += 1
         Next
         ' Saved once after all removals, even when the list of indices is empty.
-        LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+        DoSaveLiveDocList()
     End Sub
 
     ''' <summary>
@@ -649,7 +649,7 @@ Partial Public Class FormMain
         Next
         ' The list file is rewritten only when at least one copy was removed.
         If CopyDeletionDelay > 0 Then
-            LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+            DoSaveLiveDocList()
         End If
     End Function
 
@@ -799,7 +799,7 @@ Partial Public Class FormMain
                 DoCleanUpRevisions = Global.LiveDocList.TLiveDocResult.teLiveDocNotExist
             End If
         Next
-        LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+        DoSaveLiveDocList()
     End Function
 
 

@@ -360,7 +360,7 @@ Partial Public Class FormMain
                                 Select Case aLiveDoc.RemoveARevision(aRevisionIndex, True, True)
                                     Case TLiveDocResult.teOk
                                         MsgBox("The selected revision has been successfully removed.", MsgBoxStyle.Information, "Live!Doc Monitor")
-                                        Me.LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+                                        Me.DoSaveLiveDocList()
                                     Case TLiveDocResult.teWrongLiveDocIndex
                                         MsgBox("The selected revisions seems to be yet removed.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
                                     Case TLiveDocResult.teLiveDocNotExist,
@@ -381,7 +381,7 @@ Partial Public Class FormMain
                         ' The revision file is already gone here, so only a successful unlisting
                         ' is saved.
                         If aLiveDoc.RemoveARevision(aRevisionIndex, True, False) = TLiveDocResult.teOk Then
-                            Me.LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+                            Me.DoSaveLiveDocList()
                         End If
                     End If
                 End If
@@ -572,7 +572,7 @@ Partial Public Class FormMain
         Next
 
         ' Saved once after all selected documents have been updated.
-        Me.LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+        Me.DoSaveLiveDocList()
 
     End Sub
 

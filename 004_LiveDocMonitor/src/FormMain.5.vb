@@ -60,7 +60,7 @@ Partial Public Class FormMain
                 MsgBox("The rest of the documents have been sent to life!", MsgBoxStyle.Information, "Live!Doc Monitor")
             End If
             ' The list file is written only when at least one document was added.
-            LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+            DoSaveLiveDocList()
         Else
             ' Reached when every file was refused. The drop handler never calls this with an
             ' empty array.
@@ -91,6 +91,13 @@ Partial Public Class FormMain
         Dim PendingFileForm As New FormPendingFilesList
         Dim ChosenFilePathsList As List(Of String) = New List(Of String)
         PendingFileForm.Execute(CaptionPrefix, aPendingFilePathsList, ChosenFilePathsList)
+        ' The pending files under the folders to ignore are dropped and the counters redrawn.
+        If ChosenFilePathsList IsNot Nothing Then
+            For Each FolderToIgnore As String In ChosenFilePathsList
+                DoCleanUpPendingFiles(aPendingFilePathsList, FolderToIgnore, "")
+            Next
+            DoSetPendingFiles(FilesInCreation.Count, FilesInModification.Count)
+        End If
     End Sub
     Private Sub DoShowMainForm(ByVal ShowForm As Boolean)
         Me.Visible = ShowForm
@@ -324,7 +331,7 @@ Partial Public Class FormMain
         Next
         ' The list is saved once after all selected documents are updated, even when none of
         ' them matched.
-        LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+        DoSaveLiveDocList()
     End Sub
     Private Sub DoAssignAFamily(ByVal SelectedItems As ListView.SelectedListViewItemCollection, ByVal idxFamily As Integer)
         Dim aFamily As String
@@ -470,7 +477,7 @@ Partial Public Class FormMain
         DoUpdateLiveDocStatistics(Now, Configuration.StatisticsTime)
         ' Statistics are written to the list file after every tick, so counters survive an
         ' unexpected exit.
-        LiveDocList.SaveToFile(Configuration.LiveDocListFile)
+        DoSaveLiveDocList()
     End Sub
     Private Sub btnHistory_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHistory.ButtonClick
         DoOpenCurrentLocationFolder(GetSelectedLiveDoc, True)

@@ -70,7 +70,7 @@ Partial Class FormPendingFilesList
         Me.btnIgnoreFolders.TabIndex = 3
         Me.btnIgnoreFolders.Text = "&Ignore folders ..."
         Me.btnIgnoreFolders.UseVisualStyleBackColor = True
-        Me.btnIgnoreFolders.Visible = False
+        Me.btnIgnoreFolders.Visible = True
         '
         'FormPendingFilesList
         '

@@ -123,7 +123,7 @@ Public Class FormPendingFilesList
 
 #Region " btnIgnoreFolders "
     Private Sub btnIgnoreFolders_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIgnoreFolders.Click
-
+        DoClose()
     End Sub
 #End Region
 
