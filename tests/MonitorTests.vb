@@ -111,3 +111,53 @@ Public Class MonitorTests
     End Sub
 
 End Class
+
+Public Class MonitorJobTests
+
+    Private Shared Function Run(ByVal Target As Object, ByVal Name As String, ParamArray Args As Object()) As Object
+        Return Target.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, Args)
+    End Function
+
+    <Fact>
+    Public Sub SavingTheListPublishesTheAutomaticTagCloudByTheStoredStatistic()
+        Using Folder As New TempFolder
+            Dim Monitor As New FormMain
+            With Monitor.Configuration
+                .LiveDocListFile = Folder.PathOf("list.xml")
+                .PublishAutomaticTagCloud = True
+                .AutomaticTagCloudFilePath = Folder.PathOf("cloud.html")
+                .AutomaticTagCloudTagInfo = TTagCloud.TTaggedInformation.tiLiveDocuments
+                .AutomaticTagCloudParameter = TStatisticParameter.spTotalRevisions
+            End With
+            For Each Name As String In {"busy.txt", "quiet.txt"}
+                Monitor.LiveDocList.SendThisFileToLife(Folder.File(Name, Name), Now, False, Folder.PathOf("Revs"), Folder.PathOf("Links"), False)
+            Next
+            Monitor.LiveDocList.Items(0).DayStatistics.Accumulate(Now, TStatisticParameter.spTotalRevisions, 9)
+            Monitor.LiveDocList.Items(1).DayStatistics.Accumulate(Now, TStatisticParameter.spTotalRevisions, 1)
+            Run(Monitor, "DoSaveLiveDocList")
+            Assert.True(File.Exists(Folder.PathOf("list.xml")))
+            Dim Html As String = File.ReadAllText(Folder.PathOf("cloud.html"))
+            Assert.Contains(">busy.txt</a>", Html)
+            Assert.Contains("livedoc:" & Folder.PathOf("busy.txt"), Html)
+
+            Monitor.Configuration.PublishAutomaticTagCloud = False
+            File.Delete(Folder.PathOf("cloud.html"))
+            Run(Monitor, "DoSaveLiveDocList")
+            Assert.False(File.Exists(Folder.PathOf("cloud.html")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IgnoringFoldersKeepsTheMinimalFoldersAndDropsThePendingFilesUnderThem()
+        Using Pending As New FormPendingFilesList, Monitor As New FormMain
+            Dim Folders As List(Of String) = CType(Run(Pending, "GetMinimalFoldersList", New List(Of String) From {"/a/b/x.txt", "/a/y.txt", "/c/z.txt", "/c/d/w.txt"}), List(Of String))
+            Assert.Equal({"/a", "/c"}, Folders.OrderBy(Function(F) F))
+            Dim Files As New List(Of String) From {"/a/b/x.txt", "/keep/k.txt", "/c/z.txt", "/A/Y.TXT"}
+            For Each Folder As String In Folders
+                Run(Monitor, "DoCleanUpPendingFiles", Files, Folder, "")
+            Next
+            Assert.Equal({"/keep/k.txt"}, Files)
+        End Using
+    End Sub
+
+End Class
