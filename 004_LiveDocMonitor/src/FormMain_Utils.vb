@@ -53,8 +53,8 @@ Module FormMain_Utils
     ''' <remarks></remarks>
     Friend Function IsTheLiveDocListFile(ByVal FilePath As String) As Boolean
         ' Whole-path comparison that ignores case: "C:\Docs\List.xml" equals "c:\docs\list.XML".
-        ' Paths are not otherwise normalised.
-        Return (FilePath.ToLower = FormMain.Configuration.LiveDocListFile.ToLower)
+        ' Both paths are made full first, as the configured one may be relative (".\").
+        Return (My.Computer.FileSystem.GetFileInfo(FilePath).FullName.ToLower = My.Computer.FileSystem.GetFileInfo(FormMain.Configuration.LiveDocListFile).FullName.ToLower)
     End Function
     ''' <summary>
     ''' Returns True if the given file path is that of the Detailed Log file
