@@ -363,8 +363,7 @@ Partial Public Class FormMain
                                         Me.DoSaveLiveDocList()
                                     Case TLiveDocResult.teWrongLiveDocIndex
                                         MsgBox("The selected revisions seems to be yet removed.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
-                                    Case TLiveDocResult.teLiveDocNotExist,
-                                         TLiveDocResult.teLiveDocNotExist
+                                    Case TLiveDocResult.teLiveDocNotExist
                                         MsgBox("The revision file seems to be currently in use." + ControlChars.NewLine + _
                                                "Please close it before trying to remove it.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
                                 End Select

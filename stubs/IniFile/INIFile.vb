@@ -37,49 +37,46 @@ Namespace IniFileLib
         End Sub
     End Class
 
-    Public Class Sections
-        Inherits KeyedCollection(Of String, Section)
+    ''' <summary>
+    ''' Sections and keys alike: found by name, ignoring case; a missing name throws.
+    ''' </summary>
+    Public Class NamedItems(Of T As {NamedItem, New})
+        Inherits KeyedCollection(Of String, T)
 
         Public Sub New()
             MyBase.New(StringComparer.OrdinalIgnoreCase)
         End Sub
 
-        Public Overloads Function Add(ByVal Name As String) As Section
-            Dim Section As New Section With {.Name = Name}
-            Add(Section)
-            Return Section
+        Public Overloads Function Add(ByVal Name As String) As T
+            Dim Item As New T With {.Name = Name}
+            Add(Item)
+            Return Item
         End Function
 
-        Protected Overrides Function GetKeyForItem(ByVal Item As Section) As String
+        Protected Overrides Function GetKeyForItem(ByVal Item As T) As String
             Return Item.Name
         End Function
     End Class
 
-    Public Class Section
+    Public Class NamedItem
         Public Name As String
+    End Class
+
+    Public Class Sections
+        Inherits NamedItems(Of Section)
+    End Class
+
+    Public Class Section
+        Inherits NamedItem
         Public ReadOnly Keys As New Keys
     End Class
 
     Public Class Keys
-        Inherits KeyedCollection(Of String, Key)
-
-        Public Sub New()
-            MyBase.New(StringComparer.OrdinalIgnoreCase)
-        End Sub
-
-        Public Overloads Function Add(ByVal Name As String) As Key
-            Dim Key As New Key With {.Name = Name}
-            Add(Key)
-            Return Key
-        End Function
-
-        Protected Overrides Function GetKeyForItem(ByVal Item As Key) As String
-            Return Item.Name
-        End Function
+        Inherits NamedItems(Of Key)
     End Class
 
     Public Class Key
-        Public Name As String
+        Inherits NamedItem
         Public Value As String = ""
     End Class
 
