@@ -76,6 +76,29 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
+    Public Sub TheWatchRegistersCopiesFollowsNewFilesOfInterestAndCarriesARenamedFolderAlong()
+        Using Folder As New TempFolder
+            Dim Monitor As FormMain = MonitorOf(Folder, Folder.File("area/sub/doc.txt", "doc"))
+            Monitor.Configuration.FilesOfInterest = ".txt"
+            Monitor.Configuration.AutoSendFilesOfInterest = True
+            Run(Monitor, "DoManageAFileCreated", Folder.File("area/copy.txt", "doc"))
+            Run(Monitor, "DoManageAFileCreated", Folder.File("area/new.txt", "new"))
+            Assert.Equal(Folder.PathOf("area/copy.txt"), Monitor.LiveDocList.Items(0).Copies(0).FilePath)
+            Assert.Equal(Folder.PathOf("area/new.txt"), Monitor.LiveDocList.Items(1).CurrentLocation(False).FilePath)
+
+            Directory.Move(Folder.PathOf("area/sub"), Folder.PathOf("area/moved"))
+            Run(Monitor, "DoManageAFileRenamed", Folder.PathOf("area/sub"), Folder.PathOf("area/moved"))
+            Dim Moved As String = Folder.PathOf("area/moved/doc.txt")
+            Assert.Equal(Moved, Monitor.LiveDocList.Items(0).CurrentLocation(False).FilePath)
+            ' Revision files are named to the second.
+            Threading.Thread.Sleep(1000)
+            File.WriteAllText(Moved, "doc, revised")
+            Run(Monitor, "DoManageAFileChanged", Moved, FileUtils.GetFileMD5Hash(Moved))
+            Assert.Equal(2, Monitor.LiveDocList.Items(0).Revisions.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ARememberedAnswerIsCarriedOutWithoutAskingAndCancelStopsTheCheck()
         Using Folder As New TempFolder
             Dim Changed As String = Folder.File("area/changed.txt", "first")

@@ -21,8 +21,9 @@ Partial Public Class FormMain
                 OldFullPath = aLiveDoc.CurrentLocation(False).FilePath
                 FileName = My.Computer.FileSystem.GetName(OldFullPath)
                 ' Only the file name is carried over to the new folder. For example, with the
-                ' folder renamed from C:\A to C:\B, C:\A\x.doc is recorded as C:\B\x.doc.
-                DoRegisterARelocation(IxLiveDoc, NewFolderPath + "\" + FileName)
+                ' folder renamed from C:\A to C:\B, C:\A\x.doc is recorded as C:\B\x.doc, joined
+                ' with the system's separator so that later events on it match.
+                DoRegisterARelocation(IxLiveDoc, IO.Path.Combine(NewFolderPath, FileName))
             End If
 
             IxLiveDoc += 1
@@ -346,8 +347,11 @@ Partial Public Class FormMain
 
                 LiveDocFileName = My.Computer.FileSystem.GetName(aLiveDoc.CurrentLocation(True).FilePath)
                 FormLog.DoRegisterLog(LiveDocFileName + " has been deleted but its copy at " + CopyLiveDoc.FilePath + " is now considered as the original to be followed.")
-                ' The copy first becomes the current location, and only then is it removed from
-                ' the copies.
+                ' The list may have been reloaded since the deletion, so the document and its copy
+                ' are looked up again by hash and path. The copy first becomes the current
+                ' location, and only then is it removed from the copies.
+                Ix = LiveDocList.FindItemByHash(aLiveDoc.CurrentHash)
+                CopyLiveDoc = LiveDocList.Items(Ix).Copies(LiveDocList.Items(Ix).FindCopy(CopyLiveDoc.FilePath))
                 DoRegisterARelocation(Ix, CopyLiveDoc.FilePath)
                 DoRegisterACopyDeletion(Ix, CopyLiveDoc)
             End If

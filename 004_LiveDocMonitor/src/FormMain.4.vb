@@ -28,7 +28,9 @@ Partial Public Class FormMain
         ' written to the file too.
         Configuration.SaveToFile(Configuration.DefaultConfigurationFile)
 
-        ' No more checks will be done before closing
+        ' No more checks will be done before closing. The tray icon goes first: Mono would
+        ' otherwise remove it from the finalizer thread and never end.
+        NotifyIcon.Visible = False
         Me.FReallyClose = True
         Me.Close()
 

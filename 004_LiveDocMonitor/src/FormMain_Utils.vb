@@ -163,9 +163,9 @@ Module FormMain_Utils
     ''' <remarks></remarks>
     Friend Function IsALocalDrive(ByVal FilePath As Object) As Boolean
         Dim _Result As Boolean = False
-        ' Takes the first three characters, so "C:\Docs\a.doc" gives "C:\", which has the same
-        ' form as DriveInfo.Name.
-        Dim sDrive As String = Mid(CStr(FilePath), 1, 3)                         ' Take the drive part
+        ' Takes the root of the path, so "C:\Docs\a.doc" gives "C:\" (and "/home/a.doc" gives "/"),
+        ' which has the same form as DriveInfo.Name.
+        Dim sDrive As String = IO.Path.GetPathRoot(CStr(FilePath))               ' Take the drive part
         For Each aDrive As System.IO.DriveInfo In My.Computer.FileSystem.Drives
             ' Only fixed drives qualify, so removable, network and optical drives return False.
             If (aDrive.DriveType = IO.DriveType.Fixed) And (aDrive.Name.ToLower = sDrive.ToLower) Then
