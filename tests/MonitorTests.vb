@@ -85,6 +85,8 @@ Public Class MonitorTests
             Run(Monitor, "DoManageAFileCreated", Folder.File("area/new.txt", "new"))
             Assert.Equal(Folder.PathOf("area/copy.txt"), Monitor.LiveDocList.Items(0).Copies(0).FilePath)
             Assert.Equal(Folder.PathOf("area/new.txt"), Monitor.LiveDocList.Items(1).CurrentLocation(False).FilePath)
+            Run(Monitor, "DoManageAFileCreated", Folder.PathOf("area/sub/doc.txt"))
+            Assert.Single(Monitor.LiveDocList.Items(0).Copies)
 
             Directory.Move(Folder.PathOf("area/sub"), Folder.PathOf("area/moved"))
             Run(Monitor, "DoManageAFileRenamed", Folder.PathOf("area/sub"), Folder.PathOf("area/moved"))

@@ -99,6 +99,8 @@ Partial Public Class FormMain
         Dim FileName As String
 
         If CopiedLiveDocIndex >= 0 And CopiedLiveDocIndex < LiveDocList.Items.Count Then
+            ' A file at the document's own place, such as a recovered one, is the document itself.
+            If LiveDocList.Items(CopiedLiveDocIndex).CurrentLocation(True).FilePath.ToLower = FileCopyPath.ToLower Then Return
             FileName = My.Computer.FileSystem.GetName(LiveDocList.Items(CopiedLiveDocIndex).CurrentLocation(True).FilePath)
             LiveDocList.Copying(CopiedLiveDocIndex, FileCopyPath)
             FormLog.DoRegisterLog("A new copy of the file " + FileName + " has been detected in " + FileCopyPath)

@@ -192,7 +192,8 @@ Partial Public Class FormMain
 
         ReplaceFile = True
 
-        CurrentLocation = aLiveDoc.CurrentLocation(False).FilePath
+        ' The document is lost, so its place is the location it had before the loss.
+        CurrentLocation = aLiveDoc.CurrentLocation(True).FilePath
 
         If My.Computer.FileSystem.FileExists(CurrentLocation) Then
             If FileUtils.FileIsFullyCreated(CurrentLocation) Then
