@@ -45,9 +45,10 @@ Public Class FormRevisionAction
     End Sub
 
     ''' <summary>
-    ''' A close from the window frame counts as Cancel.
+    ''' A close from the window frame counts as Cancel. Mono reports the close after Accept as a
+    ''' user's close too, so an accepted choice is kept.
     ''' </summary>
     Private Sub FormRevisionAction_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        If e.CloseReason = CloseReason.UserClosing Then DoCancel()
+        If e.CloseReason = CloseReason.UserClosing And DialogResult <> Windows.Forms.DialogResult.OK Then DoCancel()
     End Sub
 End Class
