@@ -54,7 +54,6 @@ Partial Class FormNewFamilyName
         '
         'btnAccept
         '
-        Me.btnAccept.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnAccept.Location = New System.Drawing.Point(124, 51)
         Me.btnAccept.Name = "btnAccept"
         Me.btnAccept.Size = New System.Drawing.Size(75, 23)

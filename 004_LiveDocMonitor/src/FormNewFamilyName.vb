@@ -26,8 +26,8 @@ Public Class FormNewFamilyName
                 MsgBox("That family already exists. If you want to assign that family to your document(s)," & Chr(13) & Chr(10) & _
                       "cancel this dialog and assign it through the contextual menu.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
                 tbFamilyName.SelectAll()
-                ' Setting None cancels the button's own OK result, so the dialog stays open and
-                ' the user can fix the name.
+                ' Only this handler sets the result (the button has none of its own, which Mono
+                ' would act on before the check), so None keeps the dialog open to fix the name.
                 Me.DialogResult = Windows.Forms.DialogResult.None
             Else
                 Me.DialogResult = Windows.Forms.DialogResult.OK
