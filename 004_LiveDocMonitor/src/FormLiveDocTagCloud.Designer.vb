@@ -145,7 +145,7 @@ Partial Class FormLiveDocTagCloud
         Me.btnPublish.TabIndex = 8
         Me.btnPublish.Text = "&Publish ..."
         Me.btnPublish.UseVisualStyleBackColor = True
-        Me.btnPublish.Visible = False
+        Me.btnPublish.Visible = True
         '
         'FormLiveDocTagCloud
         '
