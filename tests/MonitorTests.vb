@@ -101,6 +101,52 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
+    Public Sub TheStatisticsTickAddsLostTimeToLostDocumentsAndWorkingTimeToDocumentsInUse()
+        Using Folder As New TempFolder
+            Dim InUse As String = Folder.File("area/inuse.txt", "in use")
+            Dim Monitor As FormMain = MonitorOf(Folder, InUse, Folder.File("area/gone.txt", "gone"), Folder.File("area/idle.txt", "idle"))
+            Monitor.LiveDocList.Deleting(1)
+            Using Lock As New FileStream(InUse, FileMode.Open, FileAccess.Read, FileShare.None)
+                Run(Monitor, "DoUpdateLiveDocStatistics", Now, 5)
+            End Using
+            With Monitor.LiveDocList
+                Assert.Equal(5.0, .Items(0).DayStatistics.AccumulatedStatistics(TStatisticParameter.spUsageTimeInMinutes))
+                Assert.Equal(5.0, .Items(1).DayStatistics.AccumulatedStatistics(TStatisticParameter.spLostTimeInMinutes))
+                Assert.Equal(0.0, .Items(2).DayStatistics.AccumulatedStatistics(TStatisticParameter.spUsageTimeInMinutes))
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemovingAllCopiesDeletesTheirFilesOnlyWhenAsked()
+        Using Folder As New TempFolder
+            Dim Monitor As FormMain = MonitorOf(Folder, Folder.File("area/doc.txt", "doc"))
+            Dim Kept As String = Folder.File("area/kept.txt", "doc")
+            Dim Deleted As String = Folder.File("area/deleted.txt", "doc")
+            Monitor.LiveDocList.Copying(0, Kept)
+            Assert.True(CBool(Run(Monitor, "RemoveLiveDocCopies", Monitor.LiveDocList.Items(0), False)))
+            Assert.True(File.Exists(Kept))
+            Monitor.LiveDocList.Copying(0, Deleted)
+            Assert.True(CBool(Run(Monitor, "RemoveLiveDocCopies", Monitor.LiveDocList.Items(0), True)))
+            Assert.False(File.Exists(Deleted))
+            Dim Saved As New TLiveDocList
+            Saved.LoadFromFile(Folder.PathOf("Live!Doc List.xml"))
+            Assert.Empty(Saved.Items(0).Copies)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheReleaseNewsOpenByThemselvesOnlyOnTheFirstExecution()
+        Using Folder As New TempFolder, News As New TReleaseNewsManager
+            News.Setup("Live!Doc Monitor")
+            Assert.False(News.IsFirstExecution())
+            File.WriteAllText(Folder.PathOf("ReleaseNews.ini"), "[ReleaseNews]" & vbLf & "FirstExecution = 1" & vbLf)
+            Assert.True(News.IsFirstExecution())
+            Assert.False(News.IsFirstExecution())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ARememberedAnswerIsCarriedOutWithoutAskingAndCancelStopsTheCheck()
         Using Folder As New TempFolder
             Dim Changed As String = Folder.File("area/changed.txt", "first")
