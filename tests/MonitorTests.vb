@@ -219,6 +219,21 @@ Public Class MonitorJobTests
     End Sub
 
     <Fact>
+    Public Sub AListSavedByAnotherProgramIsReloadedIntoTheView()
+        Using Folder As New TempFolder
+            Dim Monitor As FormMain = LiveDocMonitor.My.MyProject.Forms.FormMain
+            Monitor.Configuration.LiveDocListFile = ".\Live!Doc List.xml"
+            Monitor.Configuration.LiveAreaList.Add(Folder.PathOf("area"))
+            Dim SentTo As New TLiveDocList
+            SentTo.SendThisFileToLife(Folder.File("area/sent.txt", "sent"), Now, False, Folder.PathOf("Revisions"), Folder.PathOf("Links"), False)
+            SentTo.SaveToFile(Folder.PathOf("Live!Doc List.xml"))
+            Run(Monitor, "LiveDocList_FSWatcher_Changed", Nothing, New FileSystemEventArgs(WatcherChangeTypes.Changed, Folder.Path, "Live!Doc List.xml"))
+            Assert.Single(Monitor.LiveDocList.Items)
+            Assert.Equal("sent.txt", Monitor.lvLiveDocuments.Items(0).Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub IgnoringFoldersKeepsTheMinimalFoldersAndDropsThePendingFilesUnderThem()
         Using Pending As New FormPendingFilesList, Monitor As New FormMain
             Dim Folders As List(Of String) = CType(Run(Pending, "GetMinimalFoldersList", New List(Of String) From {"/a/b/x.txt", "/a/y.txt", "/c/z.txt", "/c/d/w.txt"}), List(Of String))
