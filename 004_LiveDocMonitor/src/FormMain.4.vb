@@ -28,9 +28,7 @@ Partial Public Class FormMain
         ' written to the file too.
         Configuration.SaveToFile(Configuration.DefaultConfigurationFile)
 
-        ' No more checks will be done before closing. The tray icon goes first: Mono would
-        ' otherwise remove it from the finalizer thread and never end.
-        NotifyIcon.Visible = False
+        ' No more checks will be done before closing
         Me.FReallyClose = True
         Me.Close()
 

@@ -2,8 +2,11 @@ Namespace My
 
     Partial Friend Class MyApplication
 
+        Private FMonitor As Global.LiveDocMonitor.FormMain
+
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.LiveDocMonitor.FormMain
+            FMonitor = Global.LiveDocMonitor.FormMain
+            Me.MainForm = FMonitor
         End Sub
 
         ' FormMain ends the program from its Load with Application.Exit when it must not start;
@@ -13,6 +16,9 @@ Namespace My
                 MyBase.OnRun()
             Catch ex As ObjectDisposedException
             End Try
+            ' The tray icon is taken down here, on the message loop's thread: Mono would otherwise
+            ' take it down from the finalizer thread and never end.
+            FMonitor.NotifyIcon.Visible = False
         End Sub
 
     End Class
