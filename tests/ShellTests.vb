@@ -74,6 +74,30 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub FindCopiesStartedWithALiveFileRegistersTheSelectedCopyUnderItsDocument()
+        Using Folder As New TempFolder, Main As New FormMain, Closer As New Timer With {.Interval = 200}
+            Dim Original As String = Folder.File("docs/a.txt", "content")
+            Dim Copy As String = Folder.File("docs/copy.txt", "content")
+            Folder.File("Live!Doc.ini", "[Live!Doc]")
+            Dim List As New TLiveDocList
+            List.SendThisFileToLife(Original, Now, False, Folder.PathOf("Revisions"), Folder.PathOf("Links"), False)
+            List.SaveToFile(Folder.PathOf("Live!Doc List.xml"))
+            ' The program's command line, as the shell passes it; the folder dialog is cancelled.
+            Dim ShellApplication As Object = GetType(FormMain).Assembly.GetType("LiveDocShell.My.MyProject").GetProperty("Application", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+            GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(ShellApplication,
+                New ObjectModel.ReadOnlyCollection(Of String)({"-findcopies", List.Items(0).DefaultLIVEFilePath(Folder.PathOf("Links"))}))
+            AddHandler Closer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(F) F IsNot Main).ToList().ForEach(Sub(F) F.Close())
+            Closer.Start()
+            GetType(Form).GetMethod("OnLoad", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {EventArgs.Empty})
+            Closer.Stop()
+            Main.DoRegisterSelectedCopies(New List(Of String)({Copy}))
+            Dim Saved As New TLiveDocList
+            Saved.LoadFromFile(Folder.PathOf("Live!Doc List.xml"))
+            Assert.Equal(Copy, Saved.Items(0).Copies.Single().FilePath)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ThePlotterKeepsTheLastRevisionOfEachDayAndStartsTheAxisAQuarterAfterTheLastPoint()
         Using Combo As New ComboBox, Calendar As New DateTimePicker, Chart As New Steema.TeeChart.TChart
             Dim Serie As New Steema.TeeChart.Styles.FastLine

@@ -135,6 +135,8 @@ Public Class FormMain
               ' LiveDocLink is passed ByRef and is replaced by the link read from the file.
               If DoExtractLinkFromLIVEFile(LIVEFile, LiveDocLink) Then
                 LiveDocAction.LiveDocLink = LiveDocLink
+                Dim Index As Integer = LiveDocList.LocateItemIndex(LiveDocLink, ALIVEFileResult)
+                If (Index >= 0) And (Index < LiveDocList.Items.Count) Then FLiveDoc = LiveDocList.Items(Index)
                 CloseAtTheEnd = Not LiveDocAction.Execute(LiveDocList)
               Else
                 MsgBox("This Live!Doc link (" & LiveDocLink & ") seems to be corrupted so the document can not be opened", MsgBoxStyle.Exclamation, "Live!Doc Shell")
