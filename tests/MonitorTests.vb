@@ -147,6 +147,28 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
+    Public Sub ARevisionMadeByTheStartCheckIsNeitherACopyNorAPendingFile()
+        Using Folder As New TempFolder
+            Dim Changed As String = Folder.File("area/changed.txt", "first")
+            Dim Monitor As FormMain = MonitorOf(Folder, Changed)
+            Run(Monitor, "CreateHandle")
+            File.WriteAllText(Changed, "second")
+            File.SetLastWriteTime(Changed, Now.AddHours(1))
+            Dim Args As Object() = {0, Changed, "", FileUtils.TCheckIntegrityResult.cirHashDiffers, FileUtils.TCheckIntegrityUserAction.ciuaIsANewRevision}
+            Assert.True(CBool(Run(Monitor, "DoRequestUserAction", Args)))
+            Dim Until As Date = Now.AddSeconds(2)
+            Do While Now < Until
+                Windows.Forms.Application.DoEvents()
+            Loop
+            Assert.Equal(2, Monitor.LiveDocList.Items(0).Revisions.Count)
+            Assert.Empty(Monitor.LiveDocList.Items(0).Copies)
+            For Each Pending As String In {"FilesInCreation", "FilesInModification"}
+                Assert.Empty(CType(GetType(FormMain).GetField(Pending, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Monitor), List(Of String)))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ARememberedAnswerIsCarriedOutWithoutAskingAndCancelStopsTheCheck()
         Using Folder As New TempFolder
             Dim Changed As String = Folder.File("area/changed.txt", "first")

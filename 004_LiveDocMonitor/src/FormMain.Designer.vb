@@ -90,7 +90,6 @@ Partial Class FormMain
         '
         'MainFSWatcher
         '
-        Me.MainFSWatcher.EnableRaisingEvents = True
         Me.MainFSWatcher.IncludeSubdirectories = True
         Me.MainFSWatcher.Path = "."
         Me.MainFSWatcher.SynchronizingObject = Me

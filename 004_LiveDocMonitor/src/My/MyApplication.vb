@@ -4,6 +4,11 @@ Namespace My
 
         Private FMonitor As Global.LiveDocMonitor.FormMain
 
+        ' The main view draws its family groups only with visual styles on.
+        Public Sub New()
+            Me.EnableVisualStyles = True
+        End Sub
+
         Protected Overrides Sub OnCreateMainForm()
             FMonitor = Global.LiveDocMonitor.FormMain
             Me.MainForm = FMonitor
