@@ -169,6 +169,68 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
+    Public Sub OnExitOnlyDocumentsWithDailyCleaningKeepJustTheirLatestRevisions()
+        Using Folder As New TempFolder
+            Dim Monitor As FormMain = MonitorOf(Folder, Folder.File("area/cleaned.txt", "c"), Folder.File("area/kept.txt", "k"))
+            For Each Doc As TLiveDoc In Monitor.LiveDocList.Items
+                For Hour As Integer = 1 To 2
+                    Doc.RegisterARevision(Doc.CurrentLocation(False).FilePath, "", Now.AddHours(Hour), Monitor.Configuration.RevisionsFolder, -1)
+                Next
+            Next
+            Dim Cleaned As TLiveDoc = Monitor.LiveDocList.Items(0)
+            Dim Latest As String = Cleaned.LastRevision.FilePath
+            Dim Older As String = Cleaned.Revisions(0).FilePath
+            Cleaned.RevisionOptions.DailyRevisionsCleaning.Enabled = True
+            Monitor.LiveDocList.Items(1).RevisionOptions.DailyRevisionsCleaning.Max = 1
+            Run(Monitor, "DoExit")
+            Dim Saved As New TLiveDocList
+            Saved.LoadFromFile(Folder.PathOf("Live!Doc List.xml"))
+            Assert.Equal({Latest}, Saved.Items(0).Revisions.Select(Function(R) R.FilePath))
+            Assert.False(File.Exists(Older))
+            Assert.True(File.Exists(Latest))
+            Assert.Equal(3, Saved.Items(1).Revisions.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheCombinedRevisionOptionsDifferOnlyWhenTwoSelectedDocumentsDifferAndAreNotTheirOwn()
+        Using Folder As New TempFolder
+            Dim Monitor As FormMain = MonitorOf(Folder, Folder.File("area/a.txt", "a"), Folder.File("area/b.txt", "b"), Folder.File("area/c.txt", "c"))
+            For Each Doc As TLiveDoc In Monitor.LiveDocList.Items.Take(2)
+                Doc.RevisionOptions.RevisionsCount.Limit = True
+                Doc.RevisionOptions.RevisionsCount.Max = 2
+            Next
+            With Monitor.LiveDocList.Items(2).RevisionOptions.RevisionsFolder
+                .Limit = True
+                .MaxSize = 10
+                .SizeUnits = TLiveDocRevisionOptions.TSizeUnits.rfsuKbytes
+            End With
+            Monitor.Configuration.LiveAreaList.Add(Folder.PathOf("area"))
+            Run(Monitor, "DoRefreshList", False)
+            ' The view keeps a selection only once it has its window.
+            GetType(Windows.Forms.Control).GetMethod("CreateHandle", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Monitor.lvLiveDocuments, Nothing)
+            Dim Args As Object() = {Monitor.lvLiveDocuments.SelectedItems, False}
+            Dim Combine As Func(Of Integer(), TLiveDocRevisionOptions) =
+                Function(Selected)
+                    For Each Item As Windows.Forms.ListViewItem In Monitor.lvLiveDocuments.Items
+                        Item.Selected = Selected.Contains(CInt(Item.Tag))
+                    Next
+                    Return CType(Run(Monitor, "GetCombinedRevisionOptions", Args), TLiveDocRevisionOptions)
+                End Function
+            Combine({0})
+            Assert.False(CBool(Args(1)))
+            Combine({0, 1})
+            Assert.False(CBool(Args(1)))
+            Dim Combined As TLiveDocRevisionOptions = Combine({0, 2})
+            Assert.True(CBool(Args(1)))
+            Assert.True(Combined.RevisionsCount.Limit And Combined.RevisionsFolder.Limit)
+            Combined.RevisionsFolder.Limit = False
+            Assert.True(Monitor.LiveDocList.Items(2).RevisionOptions.RevisionsFolder.Limit)
+            Assert.False(Monitor.LiveDocList.Items(0).RevisionOptions.RevisionsFolder.Limit)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ARememberedAnswerIsCarriedOutWithoutAskingAndCancelStopsTheCheck()
         Using Folder As New TempFolder
             Dim Changed As String = Folder.File("area/changed.txt", "first")

@@ -14,6 +14,14 @@ Partial Public Class FormMain
     ''' </summary>
     Private Sub DoExit()
 
+        ' Documents with daily cleaning keep only their latest revisions, the oldest going first
+        For Each LiveDoc As TLiveDoc In LiveDocList.Items
+            With LiveDoc.RevisionOptions.DailyRevisionsCleaning
+                Do While .Enabled And LiveDoc.Revisions.Count > .Max
+                    LiveDoc.RemoveARevision(0, True, True)
+                Loop
+            End With
+        Next
         ' Clean up all the revision folders
         DoCleanUpRevisions()
 
@@ -486,7 +494,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' Merges the options of all selected documents into one set for the dialog. Counts take the
     ''' highest Max, Limit and Enabled flags are true if any document has them, and the folder
-    ''' settings are taken whole from the document with the largest MaxSizeInBytes. For example,
+    ''' size and its units are taken from the document with the largest MaxSizeInBytes. For example,
     ''' revision maxima of 10 and 25 give 25.
     ''' </summary>
     Private Function GetCombinedRevisionOptions( _
@@ -509,9 +517,9 @@ Partial Public Class FormMain
 
                 aLiveDoc = Me.LiveDocList.Items(SelectedIndex)
 
-                ' Snapshot of the merged options before this document is folded in. If folding it
-                ' in changes anything, the selected documents do not share the same options.
-                LiveDocRevisionOptions = RevisionsOptions
+                ' The first selected document's options. If another selected document's options
+                ' differ from them, the selected documents do not share the same options.
+                If LiveDocRevisionOptions Is Nothing Then LiveDocRevisionOptions = aLiveDoc.RevisionOptions
                 With RevisionsOptions
                     .RevisionsCount.Max = Math.Max(.RevisionsCount.Max, aLiveDoc.RevisionOptions.RevisionsCount.Max)
                     If aLiveDoc.RevisionOptions.RevisionsCount.Limit Then
@@ -519,7 +527,9 @@ Partial Public Class FormMain
                     End If
                     If .RevisionsFolder.MaxSizeInBytes < aLiveDoc.RevisionOptions.RevisionsFolder.MaxSizeInBytes Then
                         ' If different folder options are applied for each live document the maximum size option is chosen.
-                        .RevisionsFolder = aLiveDoc.RevisionOptions.RevisionsFolder
+                        ' Its values are copied, so the dialog never edits a document's own options.
+                        .RevisionsFolder.MaxSize = aLiveDoc.RevisionOptions.RevisionsFolder.MaxSize
+                        .RevisionsFolder.SizeUnits = aLiveDoc.RevisionOptions.RevisionsFolder.SizeUnits
                     End If
                     If aLiveDoc.RevisionOptions.RevisionsFolder.Limit Then
                         .RevisionsFolder.Limit = True
@@ -530,7 +540,7 @@ Partial Public Class FormMain
                     End If
                 End With
 
-                If RevisionsOptions <> LiveDocRevisionOptions Then
+                If aLiveDoc.RevisionOptions <> LiveDocRevisionOptions Then
                     RevisionsOptionsAreDifferent = True
                 End If
 
