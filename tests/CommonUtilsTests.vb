@@ -46,6 +46,20 @@ Public Class CommonUtilsTests
         Assert.Equal(".\Live!Doc.lic", FileUtils.AddApplicationPath("Live!Doc Monitor", ".\Live!Doc.lic"))
         Assert.Equal("/abs/x", FileUtils.AddApplicationPath("Live!Doc Monitor", "/abs/x"))
         Assert.Equal(".\Revisions", FileUtils.ExtractApplicationPath("Live!Doc Monitor", ".\Revisions"))
+
+        ' An install path registered for the program, empty or in another letter case.
+        Dim Name As String = "LiveDocTests" & Guid.NewGuid().ToString("N")
+        Dim Key As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\" & Name & ".exe"
+        Try
+            For Each AppPath As String In {"", "/Opt/LiveDoc/"}
+                Using AppPaths As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Key)
+                    AppPaths.SetValue("Path", AppPath)
+                End Using
+                Assert.Equal(If(AppPath = "", "/opt/livedoc/Revisions", ".\Revisions"), FileUtils.ExtractApplicationPath(Name, "/opt/livedoc/Revisions"))
+            Next
+        Finally
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(Key, False)
+        End Try
     End Sub
 
     <Fact>

@@ -84,14 +84,14 @@ Public Module FileUtils
 
     ''' <summary>
     ''' Turns a path under the install folder back into the ".\" form that AddApplicationPath
-    ''' expands; any other path is returned as given.
+    ''' expands; any other path, or any path when the install path is empty, is returned as given.
     ''' </summary>
     Public Function ExtractApplicationPath(ByVal ApplicationName As String, ByVal FilePath As String) As String
         Dim AppPath As String
 
         AppPath = FileUtils.GetApplicationPath(ApplicationName)
-        If FilePath.ToLower.StartsWith(AppPath.ToLower) Then
-            FilePath = FilePath.Replace(AppPath, ".\")
+        If AppPath <> "" AndAlso FilePath.ToLower.StartsWith(AppPath.ToLower) Then
+            FilePath = ".\" & FilePath.Substring(AppPath.Length)
         End If
 
         Return FilePath
@@ -182,7 +182,8 @@ Public Module FileUtils
                         Sleep(1000)
                         SleepAttempts -= 1
                     End While
-                    Return SleepAttempts > 0
+                    ' The last wait may have freed the file, so it is checked once more.
+                    Return SleepAttempts > 0 OrElse FileIsFullyCreated(FilePath)
                 Else
                     Return True
                 End If
@@ -210,8 +211,11 @@ Public Module FileUtils
             ' FileShare.ReadWrite lets the file be hashed while another process has it open for
             ' writing.
             file = New FileStream(pathName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            bytes = md5.ComputeHash(file)
-            file.Close()
+            Try
+                bytes = md5.ComputeHash(file)
+            Finally
+                file.Close()
+            End Try
 
             hash = System.BitConverter.ToString(bytes)
             ' BitConverter gives "AB-01-..."; dropping the dashes yields "AB01...".
@@ -220,6 +224,8 @@ Public Module FileUtils
             Result = hash
         Catch ex As Exception
             Result = ""
+        Finally
+            md5.Clear()
         End Try
 
         Return Result
@@ -317,6 +323,16 @@ Public Module FileUtils
         Return Result
     End Function
 
+    ''' <summary>
+    ''' True when aPath is aFolder itself or lies under it, ignoring case and a trailing separator;
+    ''' e.g. "/a/b/x.txt" is in "/a/b", and "/a/bc/x.txt" is not.
+    ''' </summary>
+    Public Function IsInFolder(ByVal aPath As String, ByVal aFolder As String) As Boolean
+        Dim Separator As Char = Path.DirectorySeparatorChar
+
+        Return (aPath.TrimEnd(Separator) & Separator).ToLower.StartsWith((aFolder.TrimEnd(Separator) & Separator).ToLower)
+    End Function
+
     Public Sub OpenFolderWindow(ByVal FolderPath As String)
     Const SW_SHOWNORMAL As Integer = 1
     Dim ExtensionSruccess As Integer
@@ -346,7 +362,7 @@ Public Module FileUtils
         Try
             TmpFilePath = My.Computer.FileSystem.GetParentPath(FilePath)
 
-            Do
+            Do Until Result Or (TmpFilePath.Length = 3)
                 Attr = My.Computer.FileSystem.GetDirectoryInfo(TmpFilePath).Attributes
 
                 Result = (Attr And vbHidden) Or _
@@ -356,7 +372,7 @@ Public Module FileUtils
                 If Not Result Then
                     TmpFilePath = My.Computer.FileSystem.GetParentPath(TmpFilePath)
                 End If
-            Loop While Not (Result Or (TmpFilePath.Length = 3))
+            Loop
         Catch ex As Exception
             Result = False
         End Try

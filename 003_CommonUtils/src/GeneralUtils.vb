@@ -52,7 +52,7 @@ Public Module GeneralUtils
             'Firefox surronds the link with unwanted codes.
             Result = Result.Replace("%20", " ")
             Result = Result.Replace("%22", """")
-            If Result.Substring("livedoc:".Length, 1) = """" Then
+            If Result.Substring("livedoc:".Length).StartsWith("""") Then
                 Result = Result.Substring(0, "livedoc:".Length) & Result.Substring("livedoc:".Length + 1)
             End If
             If Result.EndsWith("""") Then

@@ -7,6 +7,7 @@ Public Module RegistryUtils
 
 #Region "Declarations"
     Declare Auto Function ExtractIconEx Lib "shell32.dll" Alias "ExtractIconEx" (ByVal lpFile As String, ByVal nIconIndex As Integer, ByRef phiconLarge As IntPtr, ByRef phiconSmall As IntPtr, ByVal nIcons As Integer) As Integer
+    Declare Auto Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
     Public Enum TIconSize
         isSmall
@@ -54,16 +55,22 @@ Public Module RegistryUtils
                     Result = ExtractIconEx(ExeName, IconIndex, iconLarge, iconSmall, 1)
 
                     ' Both sizes are requested, so 2 means a large and a small icon were both
-                    ' extracted.
+                    ' extracted. The icon returned is a copy that owns its handle, so both
+                    ' extracted handles are destroyed.
                     If Result = 2 Then
-                        Select Case IconSize
-                            Case TIconSize.isLarge
-                                Return Icon.FromHandle(iconLarge)
-                            Case TIconSize.isSmall
-                                Return Icon.FromHandle(iconSmall)
-                            Case Else
-                                Return Nothing
-                        End Select
+                        Try
+                            Select Case IconSize
+                                Case TIconSize.isLarge
+                                    Return CType(Icon.FromHandle(iconLarge).Clone(), Icon)
+                                Case TIconSize.isSmall
+                                    Return CType(Icon.FromHandle(iconSmall).Clone(), Icon)
+                                Case Else
+                                    Return Nothing
+                            End Select
+                        Finally
+                            DestroyIcon(iconLarge)
+                            DestroyIcon(iconSmall)
+                        End Try
                     Else
                         Return Nothing
                     End If
