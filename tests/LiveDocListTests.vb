@@ -189,6 +189,10 @@ Public Class LiveDocTests
             Assert.Empty(Item.Revisions)
             Assert.False(File.Exists(RevisionFile))
             Assert.Equal(TLiveDocResult.teWrongLiveDocIndex, Item.RemoveARevision(0, True, True))
+
+            Item.RegisterARevision(Source, RevisionFile, #1/2/2020#, Folder.PathOf("Revs"), -1)
+            File.Delete(RevisionFile)
+            Assert.Equal(TLiveDocResult.teLiveDocNotExist, Item.BackToARevision(0))
         End Using
     End Sub
 

@@ -112,9 +112,9 @@ Public Class TLiveDoc
         If Me.Lost Then
             Return False
         Else
-            ' This is a case-insensitive prefix test on the full file path, so an empty FolderPath
-            ' matches any document that is not lost.
-            IsCurrentlyLocatedAt = Me.CurrentLocation(False).FilePath.ToLower.StartsWith(FolderPath.ToLower)
+            ' The current path must lie in FolderPath or under it, ignoring case, so a sibling
+            ' folder whose name starts with the same text does not match.
+            IsCurrentlyLocatedAt = CommonUtils.FileUtils.IsInFolder(Me.CurrentLocation(False).FilePath, FolderPath)
         End If
     End Function
 
@@ -125,8 +125,8 @@ Public Class TLiveDoc
 
     Public Function DefaultLIVEFilePath(ByVal MyLiveDocsFolder As String) As String
         Dim LiveDocName As String
-        ' This requires at least one location, or Item(0) throws. CreateLIVEFile checks the count
-        ' first, and RemoveLIVEFile does not.
+        ' This requires at least one location, or Item(0) throws. CreateLIVEFile and
+        ' RemoveLIVEFile check the count first.
         Dim LiveDocPath As String = Me.Locations.Item(0).FilePath
 
         LiveDocName = My.Computer.FileSystem.GetName(LiveDocPath)
@@ -166,7 +166,7 @@ Public Class TLiveDoc
 
 
     Public Function RemoveLIVEFile(ByVal MyLiveDocsFolder As String) As Boolean
-        Dim LIVEFilePath As String = DefaultLIVEFilePath(MyLiveDocsFolder)
+        Dim LIVEFilePath As String = If(Me.Locations.Count > 0, DefaultLIVEFilePath(MyLiveDocsFolder), "")
 
         If My.Computer.FileSystem.FileExists(LIVEFilePath) Then
             Try
@@ -228,10 +228,10 @@ Public Class TLiveDoc
                             aResult = Me.RemoveARevision(0, True, False)
                         End If
                     Loop
-                    ' Success needs strictly more bytes freed than the excess. For example, with
-                    ' 120 MB against a 100 MB limit, removing files of 8, 7 and 6 MB frees 21 MB
-                    ' against an excess of 20 MB.
-                    If DeletedBytes > DeltaBytes Then
+                    ' Success needs at least the excess freed. For example, with 120 MB against a
+                    ' 100 MB limit, removing files of 8, 7 and 6 MB frees 21 MB against an excess
+                    ' of 20 MB.
+                    If DeletedBytes >= DeltaBytes Then
                         aResult = TLiveDocResult.teOk
                     Else
                         aResult = TLiveDocResult.teLiveDocNotExist
@@ -333,6 +333,8 @@ Public Class TLiveDoc
                 Catch ex As Exception
                     BackToARevision = TLiveDocResult.teRevisionCanNotBeRegistered
                 End Try
+            Else
+                BackToARevision = TLiveDocResult.teLiveDocNotExist
             End If
         Else
             BackToARevision = TLiveDocResult.teWrongLiveDocIndex
@@ -521,6 +523,7 @@ Public Class TLiveDocLinkInfo
         Try
             TargetInfo.Serialize(XMLfs, Me.LiveDocInitialLocation)
         Catch ex As Exception
+            XMLfs.Close()
             SaveToFile = False
             Return SaveToFile
         End Try
