@@ -139,7 +139,7 @@ Public Class FormMain
                 If (Index >= 0) And (Index < LiveDocList.Items.Count) Then FLiveDoc = LiveDocList.Items(Index)
                 CloseAtTheEnd = Not LiveDocAction.Execute(LiveDocList)
               Else
-                MsgBox("This Live!Doc link (" & LiveDocLink & ") seems to be corrupted so the document can not be opened", MsgBoxStyle.Exclamation, "Live!Doc Shell")
+                MsgBox("This Live!Doc link (" & LIVEFile & ") seems to be corrupted so the document can not be opened", MsgBoxStyle.Exclamation, "Live!Doc Shell")
                 CloseAtTheEnd = True
               End If
           End Select
