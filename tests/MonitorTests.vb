@@ -85,6 +85,9 @@ Public Class MonitorTests
             Run(Monitor, "DoManageAFileCreated", Folder.File("area/new.txt", "new"))
             Assert.Equal(Folder.PathOf("area/copy.txt"), Monitor.LiveDocList.Items(0).Copies(0).FilePath)
             Assert.Equal(Folder.PathOf("area/new.txt"), Monitor.LiveDocList.Items(1).CurrentLocation(False).FilePath)
+            ' "xt" is only a part of the listed ".txt".
+            Run(Monitor, "DoManageAFileCreated", Folder.File("area/notes.xt", "xt"))
+            Assert.Equal(2, Monitor.LiveDocList.Items.Count)
             Run(Monitor, "DoManageAFileCreated", Folder.PathOf("area/sub/doc.txt"))
             Assert.Single(Monitor.LiveDocList.Items(0).Copies)
 
@@ -169,6 +172,67 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
+    Public Sub TheLiveAreaWatcherHandlesEachEventOnceHoweverOftenItStartsAndRefusesAMissingArea()
+        ' The monitor leaves the temp folder alone, so this live area lies outside it.
+        Dim Area As String = Path.Combine("/var/tmp", "livedoc-tests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Area)
+        Try
+            Using Folder As New TempFolder
+                Dim Monitor As FormMain = MonitorOf(Folder)
+                Dim Log As New TDetailedLog(Folder.PathOf("DetailedLog.txt"))
+                Log.Initialize()
+                GetType(FormMain).GetField("DetailedLog", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Monitor, Log)
+                Monitor.Configuration.DetailedLog = True
+                Run(Monitor, "CreateHandle")
+                Assert.False(CBool(Run(Monitor, "DoStartSingleLiveAreaMonitor", Folder.PathOf("missing"))))
+                For Start As Integer = 1 To 2
+                    Assert.True(CBool(Run(Monitor, "DoStartSingleLiveAreaMonitor", Area)))
+                Next
+                File.WriteAllText(Path.Combine(Area, "new.dat"), "new")
+                Dim Until As Date = Now.AddSeconds(2)
+                Do While Now < Until
+                    Windows.Forms.Application.DoEvents()
+                Loop
+                Monitor.MainFSWatcher.EnableRaisingEvents = False
+                Log.Finish()
+                Assert.Single(File.ReadAllLines(Folder.PathOf("DetailedLog.txt")).Where(Function(Line) Line.Contains("New file created at")))
+            End Using
+        Finally
+            Directory.Delete(Area, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheIntegrityDialogFromItsTitleBarAndAnsweringNoKeepsItOpen()
+        Using Dialog As New CheckIntegrityUserActionForm
+            Dialog.Setup("/area/doc.txt", "", FileUtils.TCheckIntegrityResult.cirHashDiffers)
+            Dim StillOpen As Boolean = False
+            Dim Answer As New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler Answer.Tick, Sub()
+                                        For Each Shown As Windows.Forms.Form In Windows.Forms.Application.OpenForms
+                                            If Shown IsNot Dialog AndAlso Shown.Visible AndAlso Shown.Text = "Live!Doc Monitor" Then
+                                                Answer.Stop()
+                                                Shown.DialogResult = Windows.Forms.DialogResult.No
+                                                Exit For
+                                            End If
+                                        Next
+                                    End Sub
+            Dim Closer As New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler Closer.Tick, Sub()
+                                        Closer.Stop()
+                                        Answer.Start()
+                                        Dialog.Close()
+                                        StillOpen = Dialog.Visible
+                                        Dialog.btnAccept.PerformClick()
+                                    End Sub
+            Closer.Start()
+            Dim DoTheSame As Boolean
+            Assert.Equal(FileUtils.TCheckIntegrityUserAction.ciuaIsANewRevision, Dialog.Execute(DoTheSame))
+            Assert.True(StillOpen)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OnExitOnlyDocumentsWithDailyCleaningKeepJustTheirLatestRevisions()
         Using Folder As New TempFolder
             Dim Monitor As FormMain = MonitorOf(Folder, Folder.File("area/cleaned.txt", "c"), Folder.File("area/kept.txt", "k"))
@@ -227,6 +291,20 @@ Public Class MonitorTests
             Combined.RevisionsFolder.Limit = False
             Assert.True(Monitor.LiveDocList.Items(2).RevisionOptions.RevisionsFolder.Limit)
             Assert.False(Monitor.LiveDocList.Items(0).RevisionOptions.RevisionsFolder.Limit)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheRevisionOptionsDialogShowsAStoredFolderSizeBelowItsMinimumAtTheMinimum()
+        Using Dialog As New FormRevisionOptions
+            Dim Options As New TLiveDocRevisionOptions
+            With Options.RevisionsFolder
+                .Limit = True
+                .MinSizeInBytes = 100
+                .MaxSize = 2
+            End With
+            GetType(FormRevisionOptions).GetMethod("ShowRevisionOptions", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Dialog, {Options})
+            Assert.Equal(100D, Dialog.nudMaxRevisionsFolderSize.Value)
         End Using
     End Sub
 
@@ -303,6 +381,17 @@ Public Class MonitorJobTests
     End Sub
 
     <Fact>
+    Public Sub TheCopiesWindowOpensNothingForItsHeaderRow()
+        Using Copies As New FormCopies
+            Dim Doc As New TLiveDoc
+            Doc.Locations.Add(New TLiveDocLocation With {.FilePath = "/area/doc.txt"})
+            Doc.Copies.Add(New TLiveDocLocation With {.FilePath = "/area/copy.txt"})
+            Assert.True(Copies.Setup(Doc))
+            Run(Copies, "dgCopies_CellContentClick", Copies.dgCopies, New Windows.Forms.DataGridViewCellEventArgs(2, -1))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AListSavedByAnotherProgramIsReloadedIntoTheView()
         Using Folder As New TempFolder
             Dim Monitor As FormMain = LiveDocMonitor.My.MyProject.Forms.FormMain
@@ -320,13 +409,14 @@ Public Class MonitorJobTests
     <Fact>
     Public Sub IgnoringFoldersKeepsTheMinimalFoldersAndDropsThePendingFilesUnderThem()
         Using Pending As New FormPendingFilesList, Monitor As New FormMain
-            Dim Folders As List(Of String) = CType(Run(Pending, "GetMinimalFoldersList", New List(Of String) From {"/a/b/x.txt", "/a/y.txt", "/c/z.txt", "/c/d/w.txt"}), List(Of String))
-            Assert.Equal({"/a", "/c"}, Folders.OrderBy(Function(F) F))
-            Dim Files As New List(Of String) From {"/a/b/x.txt", "/keep/k.txt", "/c/z.txt", "/A/Y.TXT"}
+            Dim Folders As List(Of String) = CType(Run(Pending, "GetMinimalFoldersList", New List(Of String) From {"/a/b/x.txt", "/a/y.txt", "/c/z.txt", "/c/d/w.txt", "/e/fg/v.txt", "/e/f/u.txt"}), List(Of String))
+            Assert.Equal({"/a", "/c", "/e/f", "/e/fg"}, Folders.OrderBy(Function(F) F))
+            Folders.Remove("/e/fg")
+            Dim Files As New List(Of String) From {"/a/b/x.txt", "/keep/k.txt", "/c/z.txt", "/A/Y.TXT", "/e/fg/v.txt"}
             For Each Folder As String In Folders
                 Run(Monitor, "DoCleanUpPendingFiles", Files, Folder, "")
             Next
-            Assert.Equal({"/keep/k.txt"}, Files)
+            Assert.Equal({"/keep/k.txt", "/e/fg/v.txt"}, Files)
         End Using
     End Sub
 

@@ -70,14 +70,13 @@ Public Class CheckIntegrityUserActionForm
 
     Private Sub DoExecuteAction()
 		' Set before DialogResult, because assigning DialogResult closes the modal dialog and
-		' FormClosed reads this flag.
+		' FormClosing reads this flag.
 		FClosedByAccepting = True
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
 
 	Private Sub DoCancelIntegrityCheck()
-		' Answering No leaves DialogResult unset, so the dialog stays open when reached from the
-		' Cancel button.
+		' Answering No leaves DialogResult unset and FCancelling False, so the dialog stays open.
 		If MsgBox("Are you sure you want to cancel the rest of the integrity check?", MsgBoxStyle.YesNo, "Live!Doc Monitor") = MsgBoxResult.Yes Then
 			FCancelling = True
 			Me.DialogResult = Windows.Forms.DialogResult.Cancel
@@ -94,12 +93,13 @@ Public Class CheckIntegrityUserActionForm
 
 	''' <summary>
 	''' Closing from the title bar sets neither flag, so it still goes through the cancel
-	''' confirmation; closes from Accept or a confirmed Cancel are skipped here so the prompt is not
-	''' shown twice.
+	''' confirmation, and answering No keeps the dialog open; closes from Accept or a confirmed
+	''' Cancel are skipped here so the prompt is not shown twice.
 	''' </summary>
-	Private Sub CheckIntegrityUserActionForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+	Private Sub CheckIntegrityUserActionForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		If Not FClosedByAccepting And Not FCancelling Then
 			DoCancelIntegrityCheck()
+			e.Cancel = Not FCancelling
 		End If
 	End Sub
 

@@ -38,7 +38,8 @@ Public Class FormCopies
 #End Region
 
   Private Sub dgCopies_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgCopies.CellContentClick
-    If e.ColumnIndex = COL_GO Then
+    ' The header row comes as row -1 and opens nothing.
+    If e.ColumnIndex = COL_GO And e.RowIndex >= 0 Then
       Dim FileName As String
       ' Undo that reversal: with 3 copies, row 0 is item 2.
       FileName = Me.FLiveDoc.Copies.Item(Me.FLiveDoc.Copies.Count - 1 - e.RowIndex).FilePath

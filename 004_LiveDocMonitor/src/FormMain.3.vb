@@ -158,9 +158,9 @@ Partial Public Class FormMain
                 LiveDoc = LiveDocList.Items(LiveDocIndex)
                 For CopyIndex = 0 To LiveDoc.Copies.Count - 1
                     CopyLocation = LiveDoc.Copies(CopyIndex)
-                    ' A deleted folder matches every copy whose path starts with it, so one event
-                    ' can register several copy deletions. The comparison ignores case.
-                    If CopyLocation.FilePath.ToLower.StartsWith(FullPath.ToLower) Then
+                    ' A deleted folder matches every copy in it or under it, so one event can
+                    ' register several copy deletions. The comparison ignores case.
+                    If IsInFolder(CopyLocation.FilePath, FullPath) Then
                         LiveDocIndices.Add(CopyIndex)
                     End If
                 Next
@@ -304,6 +304,8 @@ Partial Public Class FormMain
                     ' same order.
                     GetExtensionIconIndex = ilLiveDocLargeIcons.Images.Count - 1
                 Else
+                    ' The small icon is taken out again, so both lists keep the same keys.
+                    ilLiveDocSmallIcons.Images.RemoveByKey(DocExtension)
                     GetExtensionIconIndex = -1
                 End If
             Else

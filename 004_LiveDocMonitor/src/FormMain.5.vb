@@ -140,6 +140,12 @@ Partial Public Class FormMain
         ' Setting the form as synchronizing object makes the watcher raise its events on the
         ' form's thread, so the handlers can update the list view and leds directly.
         aFSWatcher.SynchronizingObject = aParentForm
+        ' Removed first, so neither the Handles clauses nor an earlier setup leave a second
+        ' subscription and every event is handled once.
+        RemoveHandler aFSWatcher.Changed, OnChanged_Handler
+        RemoveHandler aFSWatcher.Renamed, OnRenamed_Handler
+        RemoveHandler aFSWatcher.Created, OnCreated_Handler
+        RemoveHandler aFSWatcher.Deleted, OnDeleted_Handler
         AddHandler aFSWatcher.Changed, OnChanged_Handler
         AddHandler aFSWatcher.Renamed, OnRenamed_Handler
         AddHandler aFSWatcher.Created, OnCreated_Handler
@@ -149,11 +155,17 @@ Partial Public Class FormMain
         Dim LiveAreaList As List(Of String) = New List(Of String)
         LiveAreaList.Add(aLiveArea)
         DoCreateLiveAreaLeds(LiveAreaList)
-        SetupFSWatcher(MainFSWatcher, aLiveArea, Me, AddressOf MainFSWatcher_Changed, AddressOf MainFSWatcher_Renamed, AddressOf MainFSWatcher_Created, AddressOf MainFSWatcher_Deleted)
-        ' Events are enabled only after the path, filter and handlers are in place, so no
-        ' notification arrives before a handler is attached.
-        MainFSWatcher.EnableRaisingEvents = True
-        Return True
+        ' A live area that is missing or unreachable makes the watcher refuse its path, and the
+        ' result is False.
+        Try
+            SetupFSWatcher(MainFSWatcher, aLiveArea, Me, AddressOf MainFSWatcher_Changed, AddressOf MainFSWatcher_Renamed, AddressOf MainFSWatcher_Created, AddressOf MainFSWatcher_Deleted)
+            ' Events are enabled only after the path, filter and handlers are in place, so no
+            ' notification arrives before a handler is attached.
+            MainFSWatcher.EnableRaisingEvents = True
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
     End Function
 #End Region
 #Region "Setup"
@@ -353,9 +365,9 @@ Partial Public Class FormMain
         ' loop would shift the items still to be visited.
         For idxFile = 0 To FilePathList.Count - 1
             Dim FilePath As String = FilePathList(idxFile)
-            ' The prefix test ignores case, so a path counts as inside the live area whatever
+            ' The folder test ignores case, so a path counts as inside the live area whatever
             ' casing the watcher or the configuration used.
-            If FilePath.ToLower.StartsWith(LiveArea.ToLower) Or ExtensionIsInList(FilePath, FilesToIgnore) Then
+            If IsInFolder(FilePath, LiveArea) Or ExtensionIsInList(FilePath, FilesToIgnore) Then
                 FileToRemoveIndexes.Add(idxFile)
             End If
         Next

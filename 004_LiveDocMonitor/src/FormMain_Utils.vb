@@ -122,11 +122,12 @@ Module FormMain_Utils
             End Try
         Else
             Dim I As Integer = (FilePath.Length - 1)
-            While (I >= 0) AndAlso (FilePath.Chars(I) <> ".")
+            ' The scan stops at a folder separator, so a dot in a folder name is not taken.
+            While (I >= 0) AndAlso (FilePath.Chars(I) <> ".") AndAlso (FilePath.Chars(I) <> "\"c) AndAlso (FilePath.Chars(I) <> "/"c)
                 I -= 1
             End While
             ' A path with no dot, or one that ends in a dot such as "notes.", gives "".
-            If (I >= 0) And (I < (FilePath.Length - 1)) Then
+            If (I >= 0) AndAlso (FilePath.Chars(I) = ".") AndAlso (I < (FilePath.Length - 1)) Then
                 _Result = FilePath.Substring(I + 1)
             End If
         End If
@@ -147,7 +148,8 @@ Module FormMain_Utils
             Try
                 sExtension = GetFileExtension(FilePath)
                 ' An empty extension never counts as listed. Any error is treated as not listed.
-                Return (sExtension.Length > 0) And ExtensionsList.Contains(sExtension)
+                ' Each listed entry, with or without its dot, must equal the whole extension.
+                Return (sExtension.Length > 0) And ExtensionsList.Split(" "c, ","c, ";"c).Any(Function(Entry) Entry.TrimStart("."c) = sExtension)
             Catch ex As Exception
                 Return False
             End Try

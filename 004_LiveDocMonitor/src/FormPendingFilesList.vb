@@ -38,15 +38,15 @@ Public Class FormPendingFilesList
         ' Iterate on all the folders. We want to omit all the deeper ones
         For Each CheckFolder As String In aFoldersList
             ' Removes aFolder itself and every folder under it, ignoring case. For example,
-            ' ["C:\A\B", "C:\X"] with "C:\A" becomes ["C:\X", "C:\A"].
-            If CheckFolder.ToLower.StartsWith(aFolder.ToLower) Then
+            ' ["C:\A\B", "C:\AB", "C:\X"] with "C:\A" becomes ["C:\AB", "C:\X", "C:\A"].
+            If CommonUtils.FileUtils.IsInFolder(CheckFolder, aFolder) Then
                 DoSubstitution = True
             Else
                 _Result.Add(CheckFolder)
             End If
             ' A folder that already sits under a listed folder is not added. For example, ["C:\A"]
             ' with "C:\A\B" stays ["C:\A"].
-            If aFolder.ToLower.StartsWith(CheckFolder.ToLower) Then IsCovered = True
+            If CommonUtils.FileUtils.IsInFolder(aFolder, CheckFolder) Then IsCovered = True
         Next
         ' Add the ancestor folder if at least one of its children was substituted, or if no listed folder contains it
         If DoSubstitution Or Not IsCovered Then

@@ -182,7 +182,8 @@ Public Class FormRevisionOptions
         If VisualUpdate Then
             FSettingUp = True
             cbLimitMaxRevisionsFolderSize.Checked = Limit
-            nudMaxRevisionsFolderSize.Value = CDec(MaxRevisionsFolderSize)
+            ' A stored size outside the spin box range is shown at the nearest end of it.
+            nudMaxRevisionsFolderSize.Value = Math.Max(nudMaxRevisionsFolderSize.Minimum, Math.Min(nudMaxRevisionsFolderSize.Maximum, CDec(MaxRevisionsFolderSize)))
             ' The unit's integer value is used as the combo index, so the enum order must match
             ' the items bytes, Kbytes, Mbytes, Gbytes.
             cbRevisionsFolderSizeUnits.SelectedIndex = CInt(SizeUnits)
