@@ -118,7 +118,7 @@ Public Class LiveDocListTests
             Assert.Equal(TLiveDocResult.teOk, List.SendThisFileToLife(Folder.File("docs/c.txt", "other"), Now, False, Folder.PathOf("Revs"), Folder.PathOf("Links"), True))
             Assert.Equal("Reports", List.Items(1).Family)
             Assert.Equal({"Orphan documents", "Reports"}, List.GetFamilyList())
-            Assert.Equal(2.0, List.GetFamiliyAccumulatedStatistics("Reports", TStatisticParameter.spTotalRelocations), 0)
+            Assert.Equal(2.0, List.GetFamilyAccumulatedStatistics("Reports", TStatisticParameter.spTotalRelocations), 0)
 
             Assert.Equal(TLiveDocResult.teOk, List.DontTrackThisFile(First, Folder.PathOf("Links")))
             Assert.False(File.Exists(Folder.PathOf("Links/a.txt.live")))

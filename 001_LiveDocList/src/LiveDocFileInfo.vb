@@ -200,8 +200,8 @@ Public Class TLiveDoc
         Dim FolderSizeInBytes As Double
         Dim DeltaBytes As Double
         Dim DeletedBytes As Double
-        Dim RevisionFilePath As Object
-        Dim RevisionFileSizeInBytes As Object
+        Dim RevisionFilePath As String
+        Dim RevisionFileSizeInBytes As Long
         Dim aResult As TLiveDocResult = TLiveDocResult.teOk
 
         With Me.RevisionOptions.RevisionsFolder

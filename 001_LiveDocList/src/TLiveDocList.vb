@@ -143,22 +143,20 @@ Public Class TLiveDocList
     ''' parent folder. It is "Orphan documents" when no item does.
     ''' </summary>
     Private Function GetFamilyName(ByVal FilePath As String) As String
-        Const ORPHANDOCUMENTS As String = "Orphan documents"
         Dim ParentPath As String = My.Computer.FileSystem.GetParentPath(FilePath)
         Dim I As Integer = FindItem(ParentPath, False, False, True)
-        GetFamilyName = ORPHANDOCUMENTS
+        GetFamilyName = TLiveDoc.DEFAULT_FAMILY_NAME
         If I >= 0 Then GetFamilyName = Items(I).Family
 
     End Function
 
 
     Public Function GetFamilyList() As List(Of String)
-        Const ORPHANDOCUMENTS As String = "Orphan documents"
         Dim OutputList As New List(Of String)
         OutputList.Clear()
-        OutputList.Add(ORPHANDOCUMENTS)
+        OutputList.Add(TLiveDoc.DEFAULT_FAMILY_NAME)
         For Each LiveDoc As TLiveDoc In Items
-            If (LiveDoc.Family.ToLower <> ORPHANDOCUMENTS) And (Not CommonUtils.GeneralUtils.StringExists(OutputList, LiveDoc.Family)) Then
+            If (LiveDoc.Family.ToLower <> TLiveDoc.DEFAULT_FAMILY_NAME) And (Not CommonUtils.GeneralUtils.StringExists(OutputList, LiveDoc.Family)) Then
                 OutputList.Add(LiveDoc.Family)
             End If
         Next
@@ -169,11 +167,11 @@ Public Class TLiveDocList
     ''' <summary>
     ''' Family names must match exactly, including case. An unknown family gives 0.
     ''' </summary>
-    Public Function GetFamiliyAccumulatedStatistics(ByVal aFamiliy As String, ByVal aStatisticParameter As TStatisticParameter) As Double
-        GetFamiliyAccumulatedStatistics = 0.0
+    Public Function GetFamilyAccumulatedStatistics(ByVal aFamily As String, ByVal aStatisticParameter As TStatisticParameter) As Double
+        GetFamilyAccumulatedStatistics = 0.0
         For Each aDoc As TLiveDoc In Items
-            If aDoc.Family = aFamiliy Then
-                GetFamiliyAccumulatedStatistics += aDoc.DayStatistics.AccumulatedStatistics(aStatisticParameter)
+            If aDoc.Family = aFamily Then
+                GetFamilyAccumulatedStatistics += aDoc.DayStatistics.AccumulatedStatistics(aStatisticParameter)
             End If
         Next
 
@@ -183,7 +181,7 @@ Public Class TLiveDocList
     ''' An empty hash means the file could not be hashed. Both that case and a file that is not
     ''' fully created return teLiveDocCanNotBeHashed.
     ''' </summary>
-    Public Function SendThisFileToLife(ByVal FilePath As String, ByVal RegisterDate As Date, ByVal CreateFirstRevision As Boolean, ByVal RevisionsFolder As String, ByVal MyLiveDocDocsFolder As String, ByVal AutoAssignFamiliy As Boolean) As TLiveDocResult
+    Public Function SendThisFileToLife(ByVal FilePath As String, ByVal RegisterDate As Date, ByVal CreateFirstRevision As Boolean, ByVal RevisionsFolder As String, ByVal MyLiveDocDocsFolder As String, ByVal AutoAssignFamily As Boolean) As TLiveDocResult
         Dim NewItem As TLiveDoc = New TLiveDoc
         Dim filename As String
         Dim NewLocation As TLiveDocLocation = New TLiveDocLocation
@@ -208,10 +206,10 @@ Public Class TLiveDocList
                 ' A file is rejected as already existing if either its current path or its
                 ' content hash is already registered.
                 If (FindItem(FilePath, False, True, True) < 0) And (FindItemByHash(NewItem.FileHash) < 0) Then
-                    If AutoAssignFamiliy Then
+                    If AutoAssignFamily Then
                         NewItem.Family = GetFamilyName(FilePath)
                     Else
-                        NewItem.Family = "Orphan documents"
+                        NewItem.Family = TLiveDoc.DEFAULT_FAMILY_NAME
                     End If
                     Items.Add(NewItem)
                     NewItem.CreateLIVEFile(MyLiveDocDocsFolder, True)

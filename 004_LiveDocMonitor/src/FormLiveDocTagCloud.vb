@@ -44,7 +44,7 @@ Public Class FormLiveDocTagCloud
                 'Include all families in Tag cloud
                 For Each lFamiliyName As String In aLiveDocList.GetFamilyList
                     ' Families are given "#" as their link.
-                    aTagCloud.Tags.Add(New TTagItem(lFamiliyName, "#", aLiveDocList.GetFamiliyAccumulatedStatistics(lFamiliyName, aStatisticParameter)))
+                    aTagCloud.Tags.Add(New TTagItem(lFamiliyName, "#", aLiveDocList.GetFamilyAccumulatedStatistics(lFamiliyName, aStatisticParameter)))
                 Next
         End Select
     End Sub
