@@ -82,10 +82,10 @@ Public Class TDayStatistics
 
         StatisticsOf = False
 
-        SysUtils.ExtractTimeOfDate(aDay)
+        SysUtils.RemoveTimeOfDate(aDay)
         For Each DayOfStatistics In FDayStatistics
             Dim aDayOfStatistics As Date = DayOfStatistics.StatisticsDay
-            SysUtils.ExtractTimeOfDate(aDayOfStatistics)
+            SysUtils.RemoveTimeOfDate(aDayOfStatistics)
             ' TimeSpan.Days truncates toward zero, so a stored day matches when it lies less than
             ' 24 hours either side of aDay. A gap of 23h59m gives Days = 0 and matches.
             If Math.Abs(aDayOfStatistics.Subtract(aDay).Days) < 1 Then
@@ -115,7 +115,7 @@ Public Class TDayStatistics
         Dim DayOfStatistics As TLiveDocDayStatistics = New TLiveDocDayStatistics
         Dim StatisticsDayPresent As Boolean = False
 
-        SysUtils.ExtractTimeOfDate(aDay)
+        SysUtils.RemoveTimeOfDate(aDay)
         DayOfStatistics.StatisticsDay = aDay
 
         ' On a match, DayOfStatistics is replaced by the stored record, so the addition below

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Security.Cryptography
-Imports IniFile
 Imports System.Windows.Forms
 
 Public Module FileUtils
@@ -334,19 +333,18 @@ Public Module FileUtils
     End Function
 
     Public Sub OpenFolderWindow(ByVal FolderPath As String)
-    Const SW_SHOWNORMAL As Integer = 1
-    Dim ExtensionSruccess As Integer
+        Const SW_SHOWNORMAL As Integer = 1
+        Dim ExtensionSuccess As Integer
 
-        ExtensionSruccess = ShellExecute(-1, "open", FolderPath, "", "", SW_SHOWNORMAL)
+        ExtensionSuccess = ShellExecute(-1, "open", FolderPath, "", "", SW_SHOWNORMAL)
     End Sub
 
     Public Sub OpenDocument(ByVal DocumentPath As String)
-    ' The value 3 is the maximized show mode, so documents open maximized whatever the constant's
-    ' name.
-    Const SW_SHOWNORMAL As Integer = 3
-    Dim ExtensionSruccess As Integer
+        ' Documents open maximized.
+        Const SW_SHOWMAXIMIZED As Integer = 3
+        Dim ExtensionSuccess As Integer
 
-        ExtensionSruccess = ShellExecute(-1, "open", DocumentPath, "", "", SW_SHOWNORMAL)
+        ExtensionSuccess = ShellExecute(-1, "open", DocumentPath, "", "", SW_SHOWMAXIMIZED)
     End Sub
 
     ''' <summary>

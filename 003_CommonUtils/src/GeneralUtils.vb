@@ -97,13 +97,13 @@ Public Module GeneralUtils
         If SizeInBytes < BYTES_IN_1KB Then
             Result = SizeInBytes.ToString & " bytes"
         ElseIf SizeInBytes < BYTES_IN_1MB Then
-            Dim Value As Double = Math.Round(SizeInBytes / 1024, 1)
+            Dim Value As Double = Math.Round(SizeInBytes / BYTES_IN_1KB, 1)
             Result = Value.ToString & " Kb"
         ElseIf SizeInBytes < BYTES_IN_1GB Then
-            Dim Value As Double = Math.Round(SizeInBytes / (1024 * 1024), 2)
+            Dim Value As Double = Math.Round(SizeInBytes / BYTES_IN_1MB, 2)
             Result = Value.ToString & " Mb"
         Else
-            Result = Math.Round(SizeInBytes / (1024 * 1024 * 1024), 2).ToString & " Gb"
+            Result = Math.Round(SizeInBytes / BYTES_IN_1GB, 2).ToString & " Gb"
         End If
 
         Return Result

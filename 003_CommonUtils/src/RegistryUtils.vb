@@ -1,6 +1,3 @@
-Imports System.Security.Cryptography
-Imports IniFile
-Imports System.Windows.Forms
 Imports System.Drawing
 
 Public Module RegistryUtils

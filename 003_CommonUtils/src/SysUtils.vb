@@ -1,7 +1,3 @@
-Imports System.Security.Cryptography
-Imports IniFile
-Imports System.Windows.Forms
-
 Public Module SysUtils
 
 #Region "Declarations"
@@ -30,9 +26,9 @@ Public Module SysUtils
     End Sub
 
     ''' <summary>
-    ''' Despite its name, this sets aDate to midnight of the same day.
+    ''' Sets aDate to midnight of the same day.
     ''' </summary>
-    Public Sub ExtractTimeOfDate(ByRef aDate As DateTime)
+    Public Sub RemoveTimeOfDate(ByRef aDate As DateTime)
         aDate = CDate(aDate.ToShortDateString)
 
     End Sub
@@ -40,9 +36,9 @@ Public Module SysUtils
 
 #Region "Launching Shell extension"
     Public Function ExecuteShellExtension(ByVal aLiveDocLink As String, ByVal aShellExtensionOperation As String) As Boolean
-    const SW_SHOWNORMAL as Integer = 1
-    Dim Result As Integer
-    dim ShellExtensionPath as string 
+        Const SW_SHOWNORMAL As Integer = 1
+        Dim Result As Integer
+        Dim ShellExtensionPath As String
 
         ShellExtensionPath = AddApplicationPath(CommonConstants.LIVEDOCSHELL_APPLICATION_NAME, ".\Live!Doc Shell.exe")
         ' Quotes are stripped from the link before it is wrapped in quotes, so it reaches the

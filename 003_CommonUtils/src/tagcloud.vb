@@ -47,9 +47,8 @@ Public Class TTagCloud
     tiFamilies = 1
   End Enum
 
-  Private FHTMLTmpFilePath As String = _
-  ""
   ' file created when viewing live!doc iframe
+  Private FHTMLTmpFilePath As String = ""
   Public Tags As System.Collections.Generic.List(Of TTagItem) = New System.Collections.Generic.List(Of TTagItem)
 
   Public Sub New()
