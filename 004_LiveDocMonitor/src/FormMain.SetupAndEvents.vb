@@ -195,7 +195,7 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub DoStartLiveDocMonitor()
-        Dim Sucess As Boolean
+        Dim Success As Boolean
         Dim LiveDocsCouldBeLimited As Boolean
         If DoReportTrialStatus(Configuration.MaxLiveDocs) Then
             NotifyIcon.Text = "Live!Doc Monitor"
@@ -205,8 +205,8 @@ Partial Public Class FormMain
                 DoRecoverGUIAppearance(Configuration.GUIAppearance)
                 If Configuration.DetailedLog Then
                     DetailedLog = New TDetailedLog(DETAILEDLOGFILENAME)
-                    Sucess = DetailedLog.Initialize
-                    If Not Sucess Then
+                    Success = DetailedLog.Initialize
+                    If Not Success Then
                         MsgBox("The log file could not be created at " + DETAILEDLOGFILENAME + "." + vbNewLine +
                                "The detailed log will not be recorded.", MsgBoxStyle.Exclamation,
                                "Live!Doc Monitor")
@@ -297,7 +297,7 @@ Partial Public Class FormMain
 #End Region
 #Region "Contextual menu"
     Private Sub DoShowLiveDocContextualMenu(ByVal SelectedItems As ListView.SelectedListViewItemCollection)
-        Dim aTolStripMenuItem, FamilyItem As ToolStripMenuItem
+        Dim aToolStripMenuItem, FamilyItem As ToolStripMenuItem
         Dim FamilyName As String
         Dim NewToolStripItemArray As List(Of ToolStripItem) = New List(Of ToolStripItem)
         Dim NewToolStripItemCollection As ToolStripItemCollection
@@ -313,16 +313,16 @@ Partial Public Class FormMain
         tsmiShowLifeEvolutionGraphs.Enabled = SelectedItems.Count = 1
 
         For Each FamilyName In FFamilyList
-            aTolStripMenuItem = New ToolStripMenuItem(FamilyName, Nothing, AddressOf cmLiveDocContextualMenu_FamilyAssigned)
+            aToolStripMenuItem = New ToolStripMenuItem(FamilyName, Nothing, AddressOf cmLiveDocContextualMenu_FamilyAssigned)
             ' The Tag is the position in FFamilyList at the time the menu opened. The
             ' drop-down is rebuilt on every opening, so positions match the current list, and
             ' -1 is reserved for the new family option.
-            aTolStripMenuItem.Tag = FamilyIndex
-            NewToolStripItemArray.Add(aTolStripMenuItem)
+            aToolStripMenuItem.Tag = FamilyIndex
+            NewToolStripItemArray.Add(aToolStripMenuItem)
             FamilyIndex += 1
         Next
         FamilyItem = New ToolStripMenuItem(NEW_FAMILY_OPTION_TEXT, Nothing, AddressOf cmLiveDocContextualMenu_FamilyAssigned)
-        FamilyItem.Tag = -1 'Means new family
+        FamilyItem.Tag = NEW_FAMILY_OPTION_TAG
         NewToolStripItemArray.Add(FamilyItem)
         NewToolStripItemCollection = tsmiAssignFamily.DropDownItems
         ' The old family entries are cleared before the new ones are added, so families are
@@ -554,7 +554,7 @@ Partial Public Class FormMain
         Dim FamilyIndex As Integer = CInt(CType(sender, ToolStripMenuItem).Tag)
         ' A new family name is chosen through a dialog that receives the existing names.
         ' Nothing is assigned if the dialog is cancelled.
-        If FamilyIndex = -1 Then
+        If FamilyIndex = NEW_FAMILY_OPTION_TAG Then
             Dim FamilyNameForm As FormNewFamilyName = New FormNewFamilyName
             Dim NewFamilyName As String = ""
             Dim ReadyFamilyName As Boolean = FamilyNameForm.Execute(FFamilyList, NewFamilyName)
@@ -587,7 +587,7 @@ Partial Public Class FormMain
     Private Sub ReleaseNewsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReleaseNewsToolStripMenuItem.Click
         DoShowReleaseNews(False)
     End Sub
-    Private Sub FTimerToRecoveryFromACopy_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles FTimerToRecoverFromACopy.Tick
+    Private Sub FTimerToRecoverFromACopy_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles FTimerToRecoverFromACopy.Tick
         ' The timer is disabled first, so it fires once and does not tick again while the
         ' recovery request is open.
         FTimerToRecoverFromACopy.Enabled = False

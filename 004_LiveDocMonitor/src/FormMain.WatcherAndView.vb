@@ -340,7 +340,7 @@ Partial Public Class FormMain
             If aLiveDoc.Lost Then
                 ' Image index 1 is used for lost documents, 2 while the file is still being
                 ' created, and 0 when no icon is found for the extension.
-                ListViewItem.ImageIndex = 1
+                ListViewItem.ImageIndex = LIVEDOCLOST_ICONINDEX
                 ListViewItem.ToolTipText = "<< Live!Doc lost >>"
             Else
                 ' Look for small icons and use them
@@ -348,12 +348,12 @@ Partial Public Class FormMain
                     DocExtension = My.Computer.FileSystem.GetFileInfo(aLiveDoc.CurrentLocation(True).FilePath).Extension
                     ItemExtensionIconIndex = GetExtensionIconIndex(DocExtension)
                     If ItemExtensionIconIndex < 0 Then
-                        ListViewItem.ImageIndex = 0
+                        ListViewItem.ImageIndex = LIVEDOC_ICONINDEX
                     Else
                         ListViewItem.ImageIndex = ItemExtensionIconIndex
                     End If
                 Else
-                    ListViewItem.ImageIndex = 2
+                    ListViewItem.ImageIndex = LIVEDOCINUSE_ICONINDEX
                 End If
                 ListViewItem.ToolTipText = aLiveDoc.CurrentLocation(False).FilePath
             End If
@@ -367,7 +367,7 @@ Partial Public Class FormMain
                 End If
                 .Add(aLiveDoc.Locations.Count.ToString)
                 .Add(aLiveDoc.Copies.Count.ToString)
-                RevisionsSubItem = .Add(CStr(aLiveDoc.Revisions.Count.ToString) & " (" & _
+                RevisionsSubItem = .Add(aLiveDoc.Revisions.Count.ToString & " (" & _
                           CommonUtils.GeneralUtils.GetReadableSize(CommonUtils.FileUtils.FolderSizeInBytes(aLiveDoc.RevisionsFolder(Configuration.RevisionsFolder))) & ")")
                 With aLiveDoc.RevisionOptions
                     ' Blue marks documents with any revision limit or daily cleaning enabled.
@@ -502,12 +502,12 @@ Partial Public Class FormMain
         For Each Copy In aLiveDoc.Copies
             CopyList.Add(Copy.FilePath)
         Next
-        RefreshButtonOptions(btnCopies, 2, CopyList, Nothing, "<< No copies are registered >>")
+        RefreshButtonOptions(btnCopies, COPIES_FIXED_MENUOPTIONS, CopyList, Nothing, "<< No copies are registered >>")
     End Sub
 
     Private Sub RefreshHistory(ByVal aLiveDoc As LiveDocList.TLiveDoc)
         Dim HistoryList As List(Of String)
-        Dim Revision As LiveDocList.TLiveDocLocation
+        Dim Location As LiveDocList.TLiveDocLocation
         Dim HistoryItemName As String
 
         ' Hide the dropdown button and show the number of locations
@@ -521,16 +521,16 @@ Partial Public Class FormMain
         ' Let the dropdown button just show the locations
         HistoryList = New List(Of String)
         HistoryList.Clear()
-        For Each Revision In aLiveDoc.Locations
-            HistoryItemName = Revision.LocationDate.ToString & " - "
-            If Revision.FilePath.Length = 0 Then
+        For Each Location In aLiveDoc.Locations
+            HistoryItemName = Location.LocationDate.ToString & " - "
+            If Location.FilePath.Length = 0 Then
                 HistoryItemName &= "<< Live!Doc lost >>"
             Else
-                HistoryItemName &= Revision.FilePath
+                HistoryItemName &= Location.FilePath
             End If
             HistoryList.Add(HistoryItemName)
         Next
-        RefreshButtonOptions(btnHistory, 2, HistoryList, Nothing, "<< No locations are registered >>")
+        RefreshButtonOptions(btnHistory, HISTORY_FIXED_MENUOPTIONS, HistoryList, Nothing, "<< No locations are registered >>")
     End Sub
 
     Private Sub RefreshRevisions(ByVal aLiveDoc As LiveDocList.TLiveDoc)
@@ -551,7 +551,7 @@ Partial Public Class FormMain
         For Each Revision In aLiveDoc.Revisions
             RevisionList.Add(Revision.RevisionDate.ToString & " - " & CommonUtils.GeneralUtils.GetReadableSize(Revision.RevisionSize) & " ...")
         Next
-        RefreshButtonOptions(btnRevisions, 1, RevisionList, AddressOf RevisionMenuItem_Click, "<< No revisions are registered >>")
+        RefreshButtonOptions(btnRevisions, REVISIONS_FIXED_MENUOPTIONS, RevisionList, AddressOf RevisionMenuItem_Click, "<< No revisions are registered >>")
         ' Set last revision sub-item as Bold
         If RevisionList.Count > 0 Then
             ' The last dropdown item is the last entry of Revisions, because the options are
@@ -601,7 +601,6 @@ Partial Public Class FormMain
         Dim FileRemoved As Boolean
         Dim CopyIndex As Integer
         Dim CopyDeletionDelay As Integer
-        Dim SystemException As Exception
 
         CopyArray = New List(Of Integer)
         CopyArray.Clear()
@@ -615,7 +614,7 @@ Partial Public Class FormMain
                     FileRemoved = True
                     Try
                         My.Computer.FileSystem.DeleteFile(CopyLocation.FilePath)
-                    Catch SystemException
+                    Catch ex As Exception
                         MsgBox("The copy file " & CopyLocation.FilePath & " could not be removed." & vbCrLf & _
                                "Please check whether the file is currently locked or protected." _
                                , MsgBoxStyle.Exclamation, "Live!Doc Monitor")
