@@ -19,7 +19,7 @@ Partial Class FormMain
     Friend WithEvents sbViews As System.Windows.Forms.ToolStripSplitButton
     Friend WithEvents LargeIconsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DetailsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SmaillIconsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SmallIconsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents chLiveDocName As System.Windows.Forms.ColumnHeader
     Friend WithEvents chLastLocationDate As System.Windows.Forms.ColumnHeader

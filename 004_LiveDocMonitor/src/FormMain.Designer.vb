@@ -62,7 +62,7 @@ Partial Class FormMain
         Me.sbViews = New System.Windows.Forms.ToolStripSplitButton
         Me.LargeIconsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.DetailsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.SmaillIconsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.SmallIconsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.menuMain = New System.Windows.Forms.MenuStrip
         Me.ToolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -435,7 +435,7 @@ Partial Class FormMain
         '
         'sbViews
         '
-        Me.sbViews.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LargeIconsToolStripMenuItem, Me.DetailsToolStripMenuItem, Me.SmaillIconsToolStripMenuItem, Me.ListToolStripMenuItem})
+        Me.sbViews.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LargeIconsToolStripMenuItem, Me.DetailsToolStripMenuItem, Me.SmallIconsToolStripMenuItem, Me.ListToolStripMenuItem})
         Me.sbViews.Image = CType(resources.GetObject("sbViews.Image"), System.Drawing.Image)
         Me.sbViews.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.sbViews.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
@@ -467,15 +467,15 @@ Partial Class FormMain
         Me.DetailsToolStripMenuItem.Text = "&Details"
         Me.DetailsToolStripMenuItem.TextImageRelation = System.Windows.Forms.TextImageRelation.Overlay
         '
-        'SmaillIconsToolStripMenuItem
+        'SmallIconsToolStripMenuItem
         '
-        Me.SmaillIconsToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.SmaillIconsToolStripMenuItem.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
-        Me.SmaillIconsToolStripMenuItem.Name = "SmaillIconsToolStripMenuItem"
-        Me.SmaillIconsToolStripMenuItem.Size = New System.Drawing.Size(139, 22)
-        Me.SmaillIconsToolStripMenuItem.Tag = "2"
-        Me.SmaillIconsToolStripMenuItem.Text = "&Small icons"
-        Me.SmaillIconsToolStripMenuItem.TextImageRelation = System.Windows.Forms.TextImageRelation.Overlay
+        Me.SmallIconsToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.SmallIconsToolStripMenuItem.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
+        Me.SmallIconsToolStripMenuItem.Name = "SmallIconsToolStripMenuItem"
+        Me.SmallIconsToolStripMenuItem.Size = New System.Drawing.Size(139, 22)
+        Me.SmallIconsToolStripMenuItem.Tag = "2"
+        Me.SmallIconsToolStripMenuItem.Text = "&Small icons"
+        Me.SmallIconsToolStripMenuItem.TextImageRelation = System.Windows.Forms.TextImageRelation.Overlay
         '
         'ListToolStripMenuItem
         '

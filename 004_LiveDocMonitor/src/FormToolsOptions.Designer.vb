@@ -36,7 +36,7 @@ Partial Class FormToolsOptions
         Me.tbFilesToIgnore = New System.Windows.Forms.TextBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.tbFilesOfInterest = New System.Windows.Forms.TextBox()
-        Me.cbAutoSendFilesOfInteres = New System.Windows.Forms.CheckBox()
+        Me.cbAutoSendFilesOfInterest = New System.Windows.Forms.CheckBox()
         Me.btnLiveAreasExplorer = New System.Windows.Forms.Button()
         Me.tbLiveArea = New System.Windows.Forms.TextBox()
         Me.Label4 = New System.Windows.Forms.Label()
@@ -169,7 +169,7 @@ Partial Class FormToolsOptions
         Me.tabLiveArea.Controls.Add(Me.tbFilesToIgnore)
         Me.tabLiveArea.Controls.Add(Me.Label5)
         Me.tabLiveArea.Controls.Add(Me.tbFilesOfInterest)
-        Me.tabLiveArea.Controls.Add(Me.cbAutoSendFilesOfInteres)
+        Me.tabLiveArea.Controls.Add(Me.cbAutoSendFilesOfInterest)
         Me.tabLiveArea.Controls.Add(Me.btnLiveAreasExplorer)
         Me.tabLiveArea.Controls.Add(Me.tbLiveArea)
         Me.tabLiveArea.Controls.Add(Me.Label4)
@@ -218,15 +218,15 @@ Partial Class FormToolsOptions
         Me.tbFilesOfInterest.Size = New System.Drawing.Size(380, 20)
         Me.tbFilesOfInterest.TabIndex = 7
         '
-        'cbAutoSendFilesOfInteres
+        'cbAutoSendFilesOfInterest
         '
-        Me.cbAutoSendFilesOfInteres.AutoSize = True
-        Me.cbAutoSendFilesOfInteres.Location = New System.Drawing.Point(6, 53)
-        Me.cbAutoSendFilesOfInteres.Name = "cbAutoSendFilesOfInteres"
-        Me.cbAutoSendFilesOfInteres.Size = New System.Drawing.Size(273, 17)
-        Me.cbAutoSendFilesOfInteres.TabIndex = 6
-        Me.cbAutoSendFilesOfInteres.Text = "Automatically send files with these extensions to live!"
-        Me.cbAutoSendFilesOfInteres.UseVisualStyleBackColor = True
+        Me.cbAutoSendFilesOfInterest.AutoSize = True
+        Me.cbAutoSendFilesOfInterest.Location = New System.Drawing.Point(6, 53)
+        Me.cbAutoSendFilesOfInterest.Name = "cbAutoSendFilesOfInterest"
+        Me.cbAutoSendFilesOfInterest.Size = New System.Drawing.Size(273, 17)
+        Me.cbAutoSendFilesOfInterest.TabIndex = 6
+        Me.cbAutoSendFilesOfInterest.Text = "Automatically send files with these extensions to live!"
+        Me.cbAutoSendFilesOfInterest.UseVisualStyleBackColor = True
         '
         'btnLiveAreasExplorer
         '
@@ -315,7 +315,7 @@ Partial Class FormToolsOptions
     Friend WithEvents tbFilesToIgnore As System.Windows.Forms.TextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents tbFilesOfInterest As System.Windows.Forms.TextBox
-    Friend WithEvents cbAutoSendFilesOfInteres As System.Windows.Forms.CheckBox
+    Friend WithEvents cbAutoSendFilesOfInterest As System.Windows.Forms.CheckBox
     Friend WithEvents btnLiveAreasExplorer As System.Windows.Forms.Button
     Friend WithEvents tbLiveArea As System.Windows.Forms.TextBox
     Friend WithEvents cbIgnoreSystemFolders As System.Windows.Forms.CheckBox

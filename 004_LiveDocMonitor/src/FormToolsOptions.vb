@@ -33,7 +33,7 @@ Public Class FormToolsOptions
 
     Private Sub DoSetAutoSendFilesOfInterestOption(ByVal AutoSendFilesOfInterest As Boolean, ByVal SetCheckBox As Boolean)
         tbFilesOfInterest.Enabled = AutoSendFilesOfInterest
-        If SetCheckBox Then cbAutoSendFilesOfInteres.Checked = AutoSendFilesOfInterest
+        If SetCheckBox Then cbAutoSendFilesOfInterest.Checked = AutoSendFilesOfInterest
     End Sub
 
     Private Sub GetCurrentConfiguration(ByRef aConfiguration As TConfiguration)
@@ -43,7 +43,7 @@ Public Class FormToolsOptions
             .MyLiveDocsFolder = tbMyLiveDocumentsFolder.Text
 
             .LiveAreaList(0) = tbLiveArea.Text
-            .AutoSendFilesOfInterest = cbAutoSendFilesOfInteres.Checked
+            .AutoSendFilesOfInterest = cbAutoSendFilesOfInterest.Checked
             ' Extensions are stored in lower case, so after Accept the text comes back lower case.
             .FilesOfInterest = tbFilesOfInterest.Text.ToLower
             .FilesToIgnore = tbFilesToIgnore.Text.ToLower
@@ -88,9 +88,9 @@ Public Class FormToolsOptions
         DoClose(False)
     End Sub
 
-    Private Sub cbAutoSendFilesOfInteres_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbAutoSendFilesOfInteres.CheckedChanged
+    Private Sub cbAutoSendFilesOfInterest_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbAutoSendFilesOfInterest.CheckedChanged
         ' enable or disable tbFilesOfInterest control
-        DoSetAutoSendFilesOfInterestOption(cbAutoSendFilesOfInteres.Checked, False)
+        DoSetAutoSendFilesOfInterestOption(cbAutoSendFilesOfInterest.Checked, False)
     End Sub
 
     Private Sub btnLiveAreasExplorer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLiveAreasExplorer.Click
