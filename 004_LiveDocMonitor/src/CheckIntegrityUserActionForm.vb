@@ -7,7 +7,7 @@ Public Class CheckIntegrityUserActionForm
     Public Sub Setup(ByVal aFilePath As String, ByVal aNewFilePath As String, ByVal aCheckIntegrityResult As TCheckIntegrityResult)
         FFilePath = aFilePath
 
-        Dim P As String = My.Computer.FileSystem.GetParentPath(FFilePath)
+        Dim ParentPath As String = My.Computer.FileSystem.GetParentPath(FFilePath)
         Dim LivedocName As String = My.Computer.FileSystem.GetName(FFilePath)
         Dim NewName As String = My.Computer.FileSystem.GetName(aNewFilePath)
 
@@ -16,7 +16,7 @@ Public Class CheckIntegrityUserActionForm
         Select Case aCheckIntegrityResult
             Case TCheckIntegrityResult.cirFileLost
 
-                lblMessage.Text = "Live document '" & LivedocName & "' has dissapeared from its last location (" & P & ") while Live!Doc Monitor was not running."
+                lblMessage.Text = "Live document '" & LivedocName & "' has dissapeared from its last location (" & ParentPath & ") while Live!Doc Monitor was not running."
                 rbIsANewRevision.Enabled = False
                 rbIsANewName.Enabled = False
                 rbRemoveLiveDoc.Enabled = True

@@ -45,16 +45,12 @@ Public Class FormCopies
       FileName = Me.FLiveDoc.Copies.Item(Me.FLiveDoc.Copies.Count - 1 - e.RowIndex).FilePath
       ' The copy may be gone since last detection; warn instead of opening.
       If My.Computer.FileSystem.FileExists(FileName) Then
-        Dim CurrentFilename As String = My.Computer.FileSystem.GetName(FileName)
         Dim FileInfo As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(FileName)
         Dim OpenFilePath As String = FileInfo.DirectoryName
 
         Dim hwnd As Integer = CType(Me.Handle, Integer)
-        Dim Doexplore As String = "explore"
-        Dim Doopen As String = ""
-        Dim noParams As String = ""
         ' Opens an Explorer window on the containing folder, not the file.
-        ShellExecute(hwnd, Doexplore, OpenFilePath, Doopen, noParams, 1)
+        ShellExecute(hwnd, "explore", OpenFilePath, "", "", 1)
       Else
         MsgBox("This copy seems to be deleted but not detected", MsgBoxStyle.Exclamation, "TrackIt!")
       End If

@@ -4,7 +4,7 @@ Imports CommonUtils
 Public Class FormLiveDocTagCloud
     Private FLiveDocList As TLiveDocList
     Private FConfiguration As TConfiguration
-    Private FTagClod As New TTagCloud
+    Private FTagCloud As New TTagCloud
     Private FSaveAsDialog As New SaveFileDialog
     Private FStatisticParameter As TStatisticParameter = TStatisticParameter.spUsageTimeInMinutes
     Private FTaggedInformation As TTagCloud.TTaggedInformation = TTagCloud.TTaggedInformation.tiLiveDocuments
@@ -42,19 +42,19 @@ Public Class FormLiveDocTagCloud
                 Next
             Case TTagCloud.TTaggedInformation.tiFamilies
                 'Include all families in Tag cloud
-                For Each lFamiliyName As String In aLiveDocList.GetFamilyList
+                For Each lFamilyName As String In aLiveDocList.GetFamilyList
                     ' Families are given "#" as their link.
-                    aTagCloud.Tags.Add(New TTagItem(lFamiliyName, "#", aLiveDocList.GetFamilyAccumulatedStatistics(lFamiliyName, aStatisticParameter)))
+                    aTagCloud.Tags.Add(New TTagItem(lFamilyName, "#", aLiveDocList.GetFamilyAccumulatedStatistics(lFamilyName, aStatisticParameter)))
                 Next
         End Select
     End Sub
 
     Private Sub DoShowHTMLTagCloud(ByVal aStatisticParameter As TStatisticParameter, ByVal aTaggedInformation As TTagCloud.TTaggedInformation)
         'Create tag cloud
-        FTagClod.Clear()
-        DoFillTagCloud(FTagClod, FLiveDocList, aStatisticParameter, aTaggedInformation)
+        FTagCloud.Clear()
+        DoFillTagCloud(FTagCloud, FLiveDocList, aStatisticParameter, aTaggedInformation)
         'Show Tag cloud in navigation control
-        FTagClod.Show(wbLiveDocTagCloud, 0)
+        FTagCloud.Show(wbLiveDocTagCloud, 0)
     End Sub
 
     Private Sub DoSelectAStatisticParameter(ByVal aStatisticParameter As TStatisticParameter, ByVal SelectItem As Boolean)
@@ -108,7 +108,7 @@ Public Class FormLiveDocTagCloud
         ' "TagCloud_Unknown.html".
         lSaveAsDialog.FileName = DEFAULT_TAGCLOUD_FILENAME + "_" + StatisticParameterName(FStatisticParameter) + "." + lSaveAsDialog.DefaultExt
         If lSaveAsDialog.ShowDialog = DialogResult.OK Then
-            If FTagClod.SaveToHTML(lSaveAsDialog.FileName, 0) Then
+            If FTagCloud.SaveToHTML(lSaveAsDialog.FileName, 0) Then
                 MsgBox("Tag cloud HTML file was successfully saved in " + lSaveAsDialog.FileName, MsgBoxStyle.Information, "Live!Doc Monitor")
             Else
                 MsgBox("Tag cloud HTML file could not be saved in " + lSaveAsDialog.FileName + "." + vbCrLf + "Please select a different folder or file name and try again.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
@@ -149,7 +149,7 @@ Public Class FormLiveDocTagCloud
     ''' closes it, which raises FormClosing and runs this again.
     ''' </summary>
     Private Sub DoClose()
-        FTagClod.Clear()
+        FTagCloud.Clear()
         Me.wbLiveDocTagCloud.Dispose()
         Me.DialogResult = DialogResult.OK
     End Sub

@@ -88,7 +88,7 @@ Public Class FormLostDocRecovery
         DoClose(False)
     End Sub
 
-    Private Sub FormLostDocOptions_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub FormLostDocRecovery_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         'Form will also be closed if the user presses ALt+F4
         If Not FClosedByUser Then
             DoClose(False)

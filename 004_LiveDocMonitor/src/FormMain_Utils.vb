@@ -73,8 +73,8 @@ Module FormMain_Utils
     ''' <returns></returns>
     ''' <remarks></remarks>
     Friend Function IsAFileToConsider(ByVal FilePath As String, ByVal aConfiguration As CommonUtils.TConfiguration) As Boolean
-        Dim aAnsi As String
-        Dim bAnsi As String
+        Dim RevisionsFolder As String
+        Dim MyLiveDocsFolder As String
         Dim _Result As Boolean = True
         ' Len returns 0 for Nothing, so both a null and an empty path are rejected here. Each
         ' later check runs only while _Result is still True, and the name index on the next line
@@ -84,12 +84,12 @@ Module FormMain_Utils
         If _Result Then _Result = (_Result And (Not IsTheDetailedLogFile(FilePath)))             ' Is not the detailed log file
         ' A file name that starts with "~" is treated as a temporary file.
         If _Result Then _Result = (_Result And (My.Computer.FileSystem.GetName(FilePath)(0) <> "~"c))            ' Not a temporary file
-        bAnsi = aConfiguration.RevisionsFolder
+        RevisionsFolder = aConfiguration.RevisionsFolder
         ' Plain prefix test that ignores case: any path that begins with this folder's text is
         ' excluded.
-        If _Result Then _Result = (_Result And (Not FilePath.ToLower.StartsWith(bAnsi.ToLower)))     ' Not the revisions folder
-        aAnsi = aConfiguration.MyLiveDocsFolder
-        If _Result Then _Result = (_Result And (Not FilePath.ToLower.StartsWith(aAnsi.ToLower)))     ' Not in my Live!Docs folder
+        If _Result Then _Result = (_Result And (Not FilePath.ToLower.StartsWith(RevisionsFolder.ToLower)))     ' Not the revisions folder
+        MyLiveDocsFolder = aConfiguration.MyLiveDocsFolder
+        If _Result Then _Result = (_Result And (Not FilePath.ToLower.StartsWith(MyLiveDocsFolder.ToLower)))     ' Not in my Live!Docs folder
         If _Result Then _Result = (_Result And (Not FilePath.ToLower.StartsWith(My.Computer.FileSystem.SpecialDirectories.Temp.ToLower)))     ' Not in temp folder
         ' These substring tests match anywhere in the path, not only at the root of a drive.
         If _Result Then _Result = (_Result And (Not FilePath.ToLower.Contains("\recycler")))      ' Not in recycler folder

@@ -99,7 +99,7 @@ Public Class FormRevisionOptions
             DoLimitMaxRevisionsCount(.RevisionsCount.Limit, .RevisionsCount.Max, True) ' this will show it too
             DoLimitRevisionsFolderSize(.RevisionsFolder.Limit, .RevisionsFolder.MinSizeInBytes, _
                                        .RevisionsFolder.MaxSize, .RevisionsFolder.SizeUnits, True)
-            DoKeepLastestRevisions(.DailyRevisionsCleaning.Enabled, .DailyRevisionsCleaning.Max, True)
+            DoKeepLatestRevisions(.DailyRevisionsCleaning.Enabled, .DailyRevisionsCleaning.Max, True)
         End With
     End Sub
 
@@ -191,7 +191,7 @@ Public Class FormRevisionOptions
         End If
     End Sub
 
-    Private Sub DoKeepLastestRevisions(ByVal Enabled As Boolean, ByVal MaxRevisions As Integer, _
+    Private Sub DoKeepLatestRevisions(ByVal Enabled As Boolean, ByVal MaxRevisions As Integer, _
                                        ByVal VisualUpdate As Boolean)
         With FTmpRevisionsOptions.DailyRevisionsCleaning
             .Enabled = Enabled
@@ -278,13 +278,13 @@ Public Class FormRevisionOptions
     Private Sub cbDailyCleaningEnabled_CheckedChanged(ByVal sender As System.Object, _
                                                       ByVal e As System.EventArgs) _
                                                       Handles cbDailyCleaningEnabled.CheckedChanged
-        DoKeepLastestRevisions(cbDailyCleaningEnabled.Checked, CInt(nudDailyMaxRevisions.Value), False)
+        DoKeepLatestRevisions(cbDailyCleaningEnabled.Checked, CInt(nudDailyMaxRevisions.Value), False)
     End Sub
 
     Private Sub nudDailyMaxRevisions_ValueChanged(ByVal sender As System.Object, _
                                                   ByVal e As System.EventArgs) _
                                                   Handles nudDailyMaxRevisions.ValueChanged
-        DoKeepLastestRevisions(cbDailyCleaningEnabled.Checked, CInt(nudDailyMaxRevisions.Value), False)
+        DoKeepLatestRevisions(cbDailyCleaningEnabled.Checked, CInt(nudDailyMaxRevisions.Value), False)
 
     End Sub
 
