@@ -75,7 +75,7 @@ Partial Public Class FormMain
     Private Const NEW_FAMILY_OPTION_TAG As Integer = -1
 
 	'We must start with the list empty so when we open it, we say, please update yourself
-	Public LiveDocList As New TliveDocList
+	Public LiveDocList As New TLiveDocList
 	Private LiveDocIndexToDelete As New List(Of Int32)
 	Private CurrentlySelectedItem As ListViewItem
 	Private FFamilyList As New List(Of String) 'List of all families
@@ -84,7 +84,7 @@ Partial Public Class FormMain
 	Private FilesInCreation As New List(Of String)
 	'List of files created by modification to analyze their evolution
 	Private FilesInModification As New List(Of String)
-	Private FLiveDocToRecoverFromACopy As TliveDoc 'When in recovery, it is here
+	Private FLiveDocToRecoverFromACopy As TLiveDoc 'When in recovery, it is here
 	
 	'Options
 	Friend Configuration As New TConfiguration("Live!Doc Monitor")
