@@ -4,7 +4,6 @@ Option Strict Off
 Option Explicit On
 
 Imports System.IO
-Imports System.IO.FileStream
 Imports LiveDocList
 
 Public Class FormMain
