@@ -207,7 +207,7 @@ Public Class FormLiveDocProperties
 
 #End Region
 
-#Region "Windows Form Designer generated code"
+#Region "Event handlers"
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         DoClose()

@@ -32,11 +32,11 @@ Public Class FormMain
   ' extracts the Live!Doc link from a .LIVE file
   ' if file does not exist or has not a valid link, then returns False and LiveDocLink = ""
   Public Function DoExtractLinkFromLIVEFile(ByVal LIVEFile As String, ByRef LiveDocLink As String) As Boolean
-    Dim FLinkInfo As New TLiveDocLinkInfo()
-    If FLinkInfo.LoadFromFile(LIVEFile) Then
+    Dim LinkInfo As New TLiveDocLinkInfo()
+    If LinkInfo.LoadFromFile(LIVEFile) Then
       ' The stored location gets the "livedoc:" prefix so the result is classed as a Live!Doc
       ' link, not as another .LIVE file.
-      LiveDocLink = "livedoc:" & FLinkInfo.LiveDocInitialLocation
+      LiveDocLink = "livedoc:" & LinkInfo.LiveDocInitialLocation
       Return True
     Else
       LiveDocLink = ""
@@ -46,17 +46,17 @@ Public Class FormMain
 
   Public Sub DoRegisterSelectedCopies(ByVal SelectedFilePaths As List(Of String))
     Dim ChangesDone As Boolean = False
-    For Each FT As String In SelectedFilePaths
+    For Each FilePath As String In SelectedFilePaths
       Try
         Dim LiveDocLocation As New TLiveDocLocation()
-        LiveDocLocation.FilePath = FT
+        LiveDocLocation.FilePath = FilePath
         ' Reading the file info is inside the Try, so a file that is gone or unreadable is
         ' reported and skipped while the other selected files are still registered.
-        LiveDocLocation.LocationDate = My.Computer.FileSystem.GetFileInfo(FT).LastWriteTime
+        LiveDocLocation.LocationDate = My.Computer.FileSystem.GetFileInfo(FilePath).LastWriteTime
         FLiveDoc.Copies.Add(LiveDocLocation)
         ChangesDone = True
       Catch E As Exception
-        MsgBox("Copy file " & FT & " could not be registered as a copy.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
+        MsgBox("Copy file " & FilePath & " could not be registered as a copy.", MsgBoxStyle.Exclamation, "Live!Doc Monitor")
       End Try
     Next
     If ChangesDone Then   ' at least one change has been done
@@ -71,10 +71,10 @@ Public Class FormMain
   ''' path does not stop the rest.
   ''' </summary>
   Private Sub DoRemoveSelectedCopies(ByVal SelectedFilePaths As List(Of String))
-    For Each FT As String In SelectedFilePaths
+    For Each FilePath As String In SelectedFilePaths
       Try
-        If My.Computer.FileSystem.FileExists(FT) Then
-          My.Computer.FileSystem.DeleteFile(FT)
+        If My.Computer.FileSystem.FileExists(FilePath) Then
+          My.Computer.FileSystem.DeleteFile(FilePath)
         End If
       Catch E As Exception
       End Try
@@ -85,8 +85,8 @@ Public Class FormMain
     Text = "Live!Doc Shell [" & LiveDocLink & "]"
     ' The list box is replaced, not appended to, so only the copies passed in are shown.
     lbFileCopies.Items.Clear()
-    For Each FT As String In ListOfCopies
-      lbFileCopies.Items.Add(FT)
+    For Each FilePath As String In ListOfCopies
+      lbFileCopies.Items.Add(FilePath)
     Next
   End Sub
 
@@ -174,8 +174,8 @@ Public Class FormMain
     ' The caller's list is cleared, so it holds only the current selection.
     SelectedFilePaths.Clear()
 
-    For Each FT As Object In lbFileCopies.SelectedItems
-      SelectedFilePaths.Add(FT.ToString)
+    For Each SelectedItem As Object In lbFileCopies.SelectedItems
+      SelectedFilePaths.Add(SelectedItem.ToString)
     Next
 
     Return lbFileCopies.SelectedItems.Count
